@@ -9,22 +9,6 @@ Imports System.Net
 Public Class FDSTalk
 
 
-    '********************************************************************
-    '*              Declarations of FDS communication                   *
-    '********************************************************************
-    Private Declare Sub Send_Message Lib "./FDSTalk.dll" (ByRef strMessage As String, _
-    ByVal IP As Integer, ByVal port As Integer)
-    Private Declare Sub Service Lib "./FDSTalk.dll" ()
-    Private Declare Sub Shutdown Lib "./FDSTalk.dll" ()
-    ''' <summary>
-    ''' The response is written back into the ByRef string as an ANSI BSTR.
-    ''' </summary>
-    Private Declare Sub Get_Response Lib "./FDSTalk.dll" (<MarshalAs(UnmanagedType.AnsiBStr)> ByRef response As String)
-    ''' <summary>
-    ''' Returns False when the native side could not start. InitializeFDS then returns False and
-    ''' sends nothing.
-    ''' </summary>
-    Private Declare Function Init Lib "./FDSTalk.dll" (ByVal port As Integer, ByRef password As String) As Boolean
     Private myFDS As FDSConnection
     Private longIP As Integer
 

@@ -29,8 +29,38 @@ Partial Public Class IRCSocket
     End Sub
 
     Public Sub Disconnect()
-        Listener.Close()
         bConnected = False
+        Listener.Close()
+    End Sub
+
+    ' Runs on its own thread: connects, then raises DataArrival with each block read until the
+    ' connection ends. A failed connect ends the thread quietly.
+    Private Sub Listen()
+        Try
+            Listener = New System.Net.Sockets.TcpClient(RemoteHost, RemotePort)
+            ns = Listener.GetStream
+        Catch
+            bConnected = False
+            Exit Sub
+        End Try
+        RaiseEvent Connected()
+        Dim buffer(8191) As Byte
+        Dim count As Integer
+        Try
+            Do
+                count = ns.Read(buffer, 0, buffer.Length)
+                If count <= 0 Then Exit Do
+                RaiseEvent DataArrival(System.Text.Encoding.ASCII.GetString(buffer, 0, count))
+            Loop
+        Catch
+        End Try
+        If bConnected Then
+            bConnected = False
+            Listener.Close()
+            RaiseEvent DisconnectedByRemote()
+        Else
+            RaiseEvent Disconnected()
+        End If
     End Sub
 
 End Class

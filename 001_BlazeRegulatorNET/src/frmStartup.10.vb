@@ -154,7 +154,7 @@ Partial Public Class frmStartup
     Private Sub CleanUpOnStartup()
         ' Month and day are not zero-padded, so single-digit values give names like RenLog_3-7-...
         Dim strPath As String = txtBRRenLogPath.Text & "\RenLog_" & _
-                Month(Now) & "-" & Day(Now) & "-" & Year(Now) & ".txt"
+                Month(Now) & "-" & DateAndTime.Day(Now) & "-" & Year(Now) & ".txt"
 
         Dim cntr As Integer
         Dim RenBuff() As String

@@ -53,6 +53,7 @@ Partial Public Class frmStartup
     End Structure
 
     Public Enum TypeInput As Integer
+        Normal = 0
         UserJoined = 1
         UserExit = 2
         MsgChat = 3

@@ -16,19 +16,19 @@ Partial Public Class frmStartup
                     ' The name is the log path plus a prefix and an unpadded date, so month 3, day
                     ' 7 gives "chat_3-7-" and the year. The path must already end in a backslash.
                     ' A Type outside 0 to 6 leaves only the bare path.
-                    strLogFilename = strLogFilename & "chat_" & Month(Now) & "-" & Day(Now) & "-" & Year(Now) & ".txt"
+                    strLogFilename = strLogFilename & "chat_" & Month(Now) & "-" & DateAndTime.Day(Now) & "-" & Year(Now) & ".txt"
                 Case 1
-                    strLogFilename = strLogFilename & "teamchat_" & Month(Now) & "-" & Day(Now) & "-" & Year(Now) & ".txt"
+                    strLogFilename = strLogFilename & "teamchat_" & Month(Now) & "-" & DateAndTime.Day(Now) & "-" & Year(Now) & ".txt"
                 Case 2
-                    strLogFilename = strLogFilename & "serverpages_" & Month(Now) & "-" & Day(Now) & "-" & Year(Now) & ".txt"
+                    strLogFilename = strLogFilename & "serverpages_" & Month(Now) & "-" & DateAndTime.Day(Now) & "-" & Year(Now) & ".txt"
                 Case 3
-                    strLogFilename = strLogFilename & "vehicles_" & Month(Now) & "-" & Day(Now) & "-" & Year(Now) & ".txt"
+                    strLogFilename = strLogFilename & "vehicles_" & Month(Now) & "-" & DateAndTime.Day(Now) & "-" & Year(Now) & ".txt"
                 Case 4
-                    strLogFilename = strLogFilename & "playerip_" & Month(Now) & "-" & Day(Now) & "-" & Year(Now) & ".txt"
+                    strLogFilename = strLogFilename & "playerip_" & Month(Now) & "-" & DateAndTime.Day(Now) & "-" & Year(Now) & ".txt"
                 Case 5
-                    strLogFilename = strLogFilename & "kick_ban_" & Month(Now) & "-" & Day(Now) & "-" & Year(Now) & ".txt"
+                    strLogFilename = strLogFilename & "kick_ban_" & Month(Now) & "-" & DateAndTime.Day(Now) & "-" & Year(Now) & ".txt"
                 Case 6
-                    strLogFilename = strLogFilename & "Archive_" & Month(Now) & "-" & Day(Now) & "-" & Year(Now) & ".txt"
+                    strLogFilename = strLogFilename & "Archive_" & Month(Now) & "-" & DateAndTime.Day(Now) & "-" & Year(Now) & ".txt"
             End Select
 
             Dim FileNum As Integer

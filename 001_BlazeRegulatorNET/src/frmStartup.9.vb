@@ -271,27 +271,27 @@ Partial Public Class frmStartup
                             Players.NoPlayers = True
 
                         Case TypeInput.PlayerInfo
-                            Dim CurInfo As PlayerInfo.CPlayerInfo
+                            Dim CurInfo As PlayerInfo.PlayerInfoStruct
                             Players.AddPlayer(strResult(iResult))
-                            CurInfo = Players.Item(Players.PlayerCount)
+                            CurInfo = Players(Players.PlayerCount)
 
                             If CurInfo.CurTeam = "GDI" Then
-                                If Players.Item(Players.PlayerCount).Name = NewUser Then
+                                If Players(Players.PlayerCount).Name = NewUser Then
                                     AT(NewUser & " has joined fighting for team GDI", , TypeInput.PlayerInfo)
                                     NewUser = ""
                                 End If
 
-                                lstGDI.Items.Add(Players.Item(Players.PlayerCount).Name)
+                                lstGDI.Items.Add(Players(Players.PlayerCount).Name)
                             Else
-                                If Players.Item(Players.PlayerCount).Name = NewUser Then
+                                If Players(Players.PlayerCount).Name = NewUser Then
                                     AT(NewUser & " has joined fighting for team Nod", , TypeInput.PlayerInfo)
                                     NewUser = ""
                                 End If
 
-                                lstNod.Items.Add(Players.Item(Players.PlayerCount).Name)
+                                lstNod.Items.Add(Players(Players.PlayerCount).Name)
                             End If
 
-                            AddToLog(Players.Item(Players.PlayerCount).Name & vbTab & Players.Item(Players.PlayerCount).IPPort, 4)
+                            AddToLog(Players(Players.PlayerCount).Name & vbTab & Players(Players.PlayerCount).IPPort, 4)
                         Case TypeInput.UserExit
                             Me.FDSTalk.FDSSendPlayerInfo()
                             CurPlayer = Mid(strResult(iResult), 19, Len(strResult(iResult)) - 14 - 18)
@@ -472,7 +472,7 @@ Partial Public Class frmStartup
         rtfServerEvents.AppendText(strFullText)
         rtfServerEvents.ScrollToCaret()
 
-        IRCText(strText, msgType, strUser, ircText)
+        Me.IRCText(strText, msgType, strUser, ircText)
     End Sub
 
 

@@ -1,0 +1,18 @@
+Imports System.Reflection
+
+''' <summary>
+''' Reaches the form's private members the way its own event handlers do.
+''' </summary>
+Public Module Helpers
+    Private Const Any As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+
+    Public Function CallPrivate(ByVal target As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
+        Return target.GetType.GetMethod(name, Any).Invoke(target, args)
+    End Function
+
+    Public Function NewTempFolder() As String
+        Dim folder As String = Path.Combine(Path.GetTempPath, "brtest_" & Guid.NewGuid.ToString("N")) & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(folder)
+        Return folder
+    End Function
+End Module
