@@ -331,7 +331,7 @@ Partial Public Class frmStartup
         Dim inif As IniFile
         Try
             lvRemoteAdmin.Items.Clear()
-            RemoteAdminList = Nothing
+            ReDim RemoteAdminList(-1)
             FileOpen(file, strPath, OpenMode.Input)
             While Not EOF(file)
                 CurLine = LineInput(file)
@@ -352,8 +352,8 @@ Partial Public Class frmStartup
                 End If
             End While
             FileClose(file)
-            ' If the file held no entries, RemoteAdminList is still Nothing here. LBound then
-            ' throws into the Catch, and the list view stays empty.
+            ' If the file held no entries, RemoteAdminList is still empty here and the list view
+            ' stays empty.
             For i As Integer = (LBound(RemoteAdminList)) To UBound(RemoteAdminList)
                 lvRemoteAdmin.Items.Add(RemoteAdminList(i).pName.ToString)
                 lvRemoteAdmin.Items(i).SubItems.Add(RemoteAdminList(i).AccessLevel.ToString)

@@ -156,7 +156,7 @@ Partial Public Class frmStartup
                             b = Nothing
                             b = Split(strResult(iResult + 6))
                             lblNodScore.Text = "Score : " & b(15)
-                            iResult = iResult + 7
+                            iResult = iResult + 6
 
                             b = Nothing
                         Case TypeInput.GameOver
@@ -308,6 +308,7 @@ Partial Public Class frmStartup
                             Dim b() As String
                             b = Split(Mid(strResult(iResult), 12))
                             CurString = Microsoft.VisualBasic.Mid(strResult(iResult), 19, Len(strResult(iResult)) - 16 - 18)
+                            CheckBRBanList(CurString)
 
                             If CurString.ToLower = "creatorone" Or CurString.ToLower = "creatortwo" Or CurString.ToLower = "creatorfds" Then
                                 FDSTalk.FDSSendMessage("BR .Net's creator has arrived....")
