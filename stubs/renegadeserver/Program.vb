@@ -33,6 +33,9 @@ Module Program
     Private TimeLimit As Integer
 
     Sub Main()
+        ' Windows paths ignore case, and the regulator names this folder both data\ and Data\.
+        Dim upper As String = Path.Combine(Folder, "Data")
+        If Not Directory.Exists(upper) Then Diagnostics.Process.Start("ln", "-s data " & Chr(34) & upper & Chr(34)).WaitForExit()
         Dim config As String = ReadIni("Server.ini", "Server", "Config")
         Dim i As Integer = 0
         Do
@@ -88,8 +91,10 @@ Module Program
             text.Append(If(l.StartsWith("Id  Name") OrElse l.StartsWith("***"), l, Now.ToString("[HH:mm:ss] ") & l) & vbCrLf)
         Next
         Dim name As String = "RenLog_" & Now.Month & "-" & Now.Day & "-" & Now.Year & ".txt"
-        IO.File.AppendAllText(Path.Combine(Folder, name), text.ToString)
-        Console.Write(text.ToString)
+        SyncLock Gate
+            IO.File.AppendAllText(Path.Combine(Folder, name), text.ToString)
+            Console.Write(text.ToString)
+        End SyncLock
     End Sub
 
     Private Sub Listen(ByVal udp As UdpClient, ByVal password As String)

@@ -10,6 +10,11 @@ Public Module Helpers
         Return target.GetType.GetMethod(name, Any).Invoke(target, args)
     End Function
 
+    ''' <summary>Clicks a button or menu item as a user does, also on a tab that is not shown.</summary>
+    Public Sub Click(ByVal control As Object)
+        CallPrivate(control, "OnClick", EventArgs.Empty)
+    End Sub
+
     Public Function NewTempFolder() As String
         Dim folder As String = Path.Combine(Path.GetTempPath, "brtest_" & Guid.NewGuid.ToString("N")) & Path.DirectorySeparatorChar
         Directory.CreateDirectory(folder)

@@ -1,0 +1,104 @@
+Imports System.Diagnostics
+Imports System.Net
+Imports System.Net.Sockets
+
+''' <summary>
+''' Runs the FDS stand-in (stubs/renegadeserver) in a fresh copy of its folder, on a free port, and
+''' joins a form to it the way the program does at start (BRConfig.ini beside the exe, then Load).
+''' </summary>
+Public Class FdsStandIn
+    Implements IDisposable
+
+    Public ReadOnly Folder As String = NewTempFolder()
+    Private ReadOnly Server As Process
+    Private ReadOnly Output As New List(Of String)
+    Private Consumed As Integer
+
+    Public Sub New()
+        Dim built As String = Path.GetFullPath(Path.Combine(Application.StartupPath, "../../../../../stubs/renegadeserver/bin/Debug/net48"))
+        For Each file As String In Directory.GetFiles(built, "*", SearchOption.AllDirectories)
+            If Path.GetFileName(file).StartsWith("results") OrElse Path.GetFileName(file).StartsWith("RenLog") OrElse file.Contains("/Data/") Then Continue For
+            Dim target As String = Folder & file.Substring(built.Length + 1)
+            Directory.CreateDirectory(Path.GetDirectoryName(target))
+            IO.File.Copy(file, target)
+        Next
+        Dim port As Integer = FreePort()
+        For Each ini As String In {Folder & "Server.ini", Folder & "Gamespy.ini"}
+            IO.File.WriteAllText(ini, IO.File.ReadAllText(ini).Replace("RemoteAdminPort=4849", "RemoteAdminPort=" & port))
+        Next
+        Dim start As New ProcessStartInfo("mono", """" & Folder & "renegadeserver.exe""")
+        start.UseShellExecute = False
+        start.RedirectStandardInput = True
+        start.RedirectStandardOutput = True
+        Server = Process.Start(start)
+        AddHandler Server.OutputDataReceived, Sub(s, e) If e.Data IsNot Nothing Then SyncLock Output : Output.Add(e.Data) : End SyncLock
+        Server.BeginOutputReadLine()
+        Assert.True(WaitFor("listening"), "the FDS stand-in did not start")
+    End Sub
+
+    Private Shared Function FreePort() As Integer
+        Dim probe As New TcpListener(IPAddress.Loopback, 0)
+        probe.Start()
+        FreePort = CType(probe.LocalEndpoint, IPEndPoint).Port
+        probe.Stop()
+    End Function
+
+    ''' <summary>A console line that stands for what a player does.</summary>
+    Public Sub Send(ByVal line As String)
+        Server.StandardInput.WriteLine(line)
+    End Sub
+
+    Public Function Lines() As String()
+        SyncLock Output
+            Return Output.ToArray
+        End SyncLock
+    End Function
+
+    ''' <summary>Waits until the stand-in prints a line holding the text, after the last one waited for.</summary>
+    Public Function WaitFor(ByVal text As String) As Boolean
+        Dim until As Date = Now.AddSeconds(10)
+        Do While Now < until
+            Dim seen() As String = Lines()
+            For i As Integer = Consumed To seen.Length - 1
+                If seen(i).Contains(text) Then
+                    Consumed = i + 1
+                    Return True
+                End If
+            Next
+            Threading.Thread.Sleep(50)
+        Loop
+        Return False
+    End Function
+
+    ''' <summary>Starts the program's form with a BRConfig.ini that points at this folder, and connects.</summary>
+    Public Function Connect(Optional ByVal extraSettings As String = "") As frmStartup
+        For Each leftover As String In {"Bans.txt", "RemoteAdmin.txt", "Warnings.txt", "BRConfig.ini"}
+            IO.File.Delete(Path.Combine(Application.StartupPath, leftover))
+        Next
+        IO.File.WriteAllText(Path.Combine(Application.StartupPath, "BRConfig.ini"),
+            "[Settings]" & vbCrLf & "FDSDir=" & Folder & vbCrLf & "RenLogPath=" & Folder & vbCrLf &
+            "FDSTalkPort=0" & vbCrLf & "GameMode=WOL" & vbCrLf & extraSettings & vbCrLf &
+            "[Logging]" & vbCrLf & "Path=" & Folder & "Logs/" & vbCrLf)
+        Directory.CreateDirectory(Folder & "Logs")
+        Dim form As New frmStartup
+        form.Show()
+        form.mnuFileFDSConnect_Click(Nothing, Nothing)
+        Capture(form, "No players")
+        Return form
+    End Function
+
+    ''' <summary>One tick of the form's RenLog capture, once the stand-in has printed the text.</summary>
+    Public Sub Capture(ByVal form As frmStartup, Optional ByVal text As String = Nothing)
+        If text IsNot Nothing Then Assert.True(WaitFor(text), "the stand-in never printed: " & text)
+        Threading.Thread.Sleep(100)
+        CallPrivate(form, "tmrServerCapture_Tick", Nothing, EventArgs.Empty)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Try
+            Server.StandardInput.WriteLine("quit")
+            If Not Server.WaitForExit(3000) Then Server.Kill()
+        Catch
+        End Try
+    End Sub
+End Class
