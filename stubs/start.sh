@@ -6,6 +6,8 @@ cd "$(dirname "$0")/.."
 dotnet build BlazeRegulatorNET.slnx -nologo -v q -clp:ErrorsOnly
 export MONO_IOMAP=all
 app=001_BlazeRegulatorNET/src/bin/Debug/net48
-cp -n stubs/BRConfig.ini "$app/BRConfig.stand-in.ini"
+fds="$PWD/stubs/renegadeserver/bin/Debug/net48/"
+# The example's folder paths are relative; the copy gets them absolute, as Shell needs for Run FDS Normal.
+[ -f "$app/BRConfig.stand-in.ini" ] || sed "s#^\(FDSDir\|RenLogPath\)=.*#\1=$fds#" stubs/BRConfig.ini > "$app/BRConfig.stand-in.ini"
 (cd "$app" && exec mono BlazeRegulatorNET.exe BRConfig.stand-in.ini) &
 cd stubs/renegadeserver/bin/Debug/net48 && exec mono renegadeserver.exe

@@ -59,7 +59,9 @@ Module Program
         Console.WriteLine("FDS stand-in listening on UDP " & udp.Client.LocalEndPoint.ToString)
 
         Dim line As String = Console.ReadLine
-        Do While line IsNot Nothing AndAlso line.Trim.ToLower <> "quit"
+        Do While line Is Nothing OrElse line.Trim.ToLower <> "quit"
+            ' Started with no console (Run FDS Normal), it keeps serving the remote admin port.
+            If line Is Nothing Then Threading.Thread.Sleep(Threading.Timeout.Infinite)
             SyncLock Gate
                 PlayerAction(line.Trim)
             End SyncLock

@@ -173,4 +173,18 @@ Public Class FdsLinkTests
             Assert.Contains("GameSpyGamePort=4850", File.ReadAllText(fds.Folder & "Gamespy.ini"))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub RunFdsNormalStartsTheServerInTheFdsFolder()
+        Using fds As New FdsStandIn(False)
+            Dim form As frmStartup = fds.Open
+            Click(form.mnuFileRunFDSNormal)
+            Dim renLog As String = fds.Folder & "RenLog_" & Month(Now) & "-" & DateAndTime.Day(Now) & "-" & Year(Now) & ".txt"
+            Dim until As Date = Now.AddSeconds(10)
+            Do Until (File.Exists(renLog) AndAlso File.ReadAllText(renLog).Contains("Loading level C&C_Field.mix")) OrElse Now > until
+                Threading.Thread.Sleep(100)
+            Loop
+            Assert.True(Now <= until, "the FDS did not start")
+        End Using
+    End Sub
 End Class

@@ -14,7 +14,7 @@ Public Class FdsStandIn
     Private ReadOnly Output As New List(Of String)
     Private Consumed As Integer
 
-    Public Sub New()
+    Public Sub New(Optional ByVal start As Boolean = True)
         Dim built As String = Path.GetFullPath(Path.Combine(Application.StartupPath, "../../../../../stubs/renegadeserver/bin/Debug/net48"))
         For Each file As String In Directory.GetFiles(built, "*", SearchOption.AllDirectories)
             If Path.GetFileName(file).StartsWith("results") OrElse Path.GetFileName(file).StartsWith("RenLog") OrElse file.Contains("/Data/") Then Continue For
@@ -26,11 +26,12 @@ Public Class FdsStandIn
         For Each ini As String In {Folder & "Server.ini", Folder & "Gamespy.ini"}
             IO.File.WriteAllText(ini, IO.File.ReadAllText(ini).Replace("RemoteAdminPort=4849", "RemoteAdminPort=" & port))
         Next
-        Dim start As New ProcessStartInfo("mono", """" & Folder & "renegadeserver.exe""")
-        start.UseShellExecute = False
-        start.RedirectStandardInput = True
-        start.RedirectStandardOutput = True
-        Server = Process.Start(start)
+        If Not start Then Exit Sub
+        Dim info As New ProcessStartInfo("mono", """" & Folder & "renegadeserver.exe""")
+        info.UseShellExecute = False
+        info.RedirectStandardInput = True
+        info.RedirectStandardOutput = True
+        Server = Process.Start(info)
         AddHandler Server.OutputDataReceived, Sub(s, e) If e.Data IsNot Nothing Then SyncLock Output : Output.Add(e.Data) : End SyncLock
         Server.BeginOutputReadLine()
         Assert.True(WaitFor("listening"), "the FDS stand-in did not start")
@@ -72,7 +73,15 @@ Public Class FdsStandIn
 
     ''' <summary>Starts the program's form with a BRConfig.ini that points at this folder, and connects.</summary>
     Public Function Connect(Optional ByVal extraSettings As String = "") As frmStartup
-        For Each leftover As String In {"Bans.txt", "RemoteAdmin.txt", "Warnings.txt", "BRConfig.ini"}
+        Dim form As frmStartup = Open(extraSettings)
+        form.mnuFileFDSConnect_Click(Nothing, Nothing)
+        Capture(form, "No players")
+        Return form
+    End Function
+
+    ''' <summary>Starts the program's form with a BRConfig.ini that points at this folder.</summary>
+    Public Function Open(Optional ByVal extraSettings As String = "") As frmStartup
+        For Each leftover As String In {"Bans.txt", "RemoteAdmin.txt", "warnings.brc", "BRConfig.ini"}
             IO.File.Delete(Path.Combine(Application.StartupPath, leftover))
         Next
         IO.File.WriteAllText(Path.Combine(Application.StartupPath, "BRConfig.ini"),
@@ -82,8 +91,6 @@ Public Class FdsStandIn
         Directory.CreateDirectory(Folder & "Logs")
         Dim form As New frmStartup
         form.Show()
-        form.mnuFileFDSConnect_Click(Nothing, Nothing)
-        Capture(form, "No players")
         Return form
     End Function
 
@@ -95,6 +102,9 @@ Public Class FdsStandIn
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' Ends a copy that the program started itself (Run FDS Normal).
+        Process.Start("pkill", "-f " & Folder).WaitForExit()
+        If Server Is Nothing Then Exit Sub
         Try
             Server.StandardInput.WriteLine("quit")
             If Not Server.WaitForExit(3000) Then Server.Kill()
