@@ -38,6 +38,7 @@ Partial Public Class frmStartup
     Dim QKickText As String = ""    'Kick Text
     Dim Lad As New LocalLadder 'Local Ladder
     Dim Warning As New PlayerWarning    'Player warning object. 1 Strike before ban, 2 Strikes and kicked
+    Dim WebServer As New clsWebServer(Me)  'Web admin on port 2311
     Dim NewUser As String = ""  'Update skin functions with newest user
     ''' <summary>
     ''' Captured once when the form instance is built, since field initializers run right after

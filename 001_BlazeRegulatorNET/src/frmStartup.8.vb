@@ -329,6 +329,7 @@ Partial Public Class frmStartup
 
             ls.pbLoadingBar.Value = 35
             ls.lblLoadingText.Text = "Loading : Web Items"
+            WebServer.Listen()
 
             ls.pbLoadingBar.Value = 50
             ls.lblLoadingText.Text = "Loading : Renegade FDS Configurations..."
@@ -410,6 +411,7 @@ Partial Public Class frmStartup
 #End Region
 
     Private Sub frmStartup_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+        WebServer.EndListen()
         If IsConnected Then
             mnuFileFDSConnect_Click(sender, e)
             ' The timers stop before FDSShutdown, and before FDSTalk is set to Nothing, so no tick

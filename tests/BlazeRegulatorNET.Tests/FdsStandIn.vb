@@ -13,6 +13,7 @@ Public Class FdsStandIn
     Private ReadOnly Server As Process
     Private ReadOnly Output As New List(Of String)
     Private Consumed As Integer
+    Private ReadOnly Forms As New List(Of frmStartup)
 
     Public Sub New(Optional ByVal start As Boolean = True)
         Dim built As String = Path.GetFullPath(Path.Combine(Application.StartupPath, "../../../../../stubs/renegadeserver/bin/Debug/net48"))
@@ -87,9 +88,10 @@ Public Class FdsStandIn
         IO.File.WriteAllText(Path.Combine(Application.StartupPath, "BRConfig.ini"),
             "[Settings]" & vbCrLf & "FDSDir=" & Folder & vbCrLf & "RenLogPath=" & Folder & vbCrLf &
             "FDSTalkPort=0" & vbCrLf & "GameMode=WOL" & vbCrLf & extraSettings & vbCrLf &
-            "[Logging]" & vbCrLf & "Path=" & Folder & "Logs/" & vbCrLf)
-        Directory.CreateDirectory(Folder & "Logs")
+            "[Logging]" & vbCrLf & "Path=" & Application.StartupPath & "/logs/" & vbCrLf)
+        Directory.CreateDirectory(Application.StartupPath & "/logs")
         Dim form As New frmStartup
+        Forms.Add(form)
         form.Show()
         Return form
     End Function
@@ -102,6 +104,9 @@ Public Class FdsStandIn
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        For Each form As frmStartup In Forms
+            form.Close()
+        Next
         ' Ends a copy that the program started itself (Run FDS Normal).
         Process.Start("pkill", "-f " & Folder).WaitForExit()
         If Server Is Nothing Then Exit Sub
