@@ -90,6 +90,7 @@ Public Class FdsStandIn
             "FDSTalkPort=0" & vbCrLf & "GameMode=WOL" & vbCrLf & extraSettings & vbCrLf &
             "[Logging]" & vbCrLf & "Path=" & Application.StartupPath & "/logs/" & vbCrLf)
         Directory.CreateDirectory(Application.StartupPath & "/logs")
+        Directory.CreateDirectory(Application.StartupPath & "/Results")
         Dim form As New frmStartup
         Forms.Add(form)
         form.Show()
