@@ -5,6 +5,8 @@ set -e
 cd "$(dirname "$0")/.."
 dotnet build BlazeRegulatorNET.slnx -nologo -v q -clp:ErrorsOnly
 export MONO_IOMAP=all
+# Help > Read Me runs notepad.exe: its stand-in shows the file with xmessage.
+export PATH="$PWD/stubs/notepad:$PATH"
 app=001_BlazeRegulatorNET/src/bin/Debug/net48
 fds="$PWD/stubs/renegadeserver/bin/Debug/net48/"
 # The example's folder paths are relative; the copy gets them absolute, as Shell needs for Run FDS Normal.

@@ -6,7 +6,8 @@ export MONO_IOMAP=all
 dotnet build BlazeRegulatorNET.slnx -nologo -v q -clp:ErrorsOnly
 out=tests/BlazeRegulatorNET.Tests/bin/Debug/net48
 set +e
-mono "$out/xunit.console.exe" "$out/BlazeRegulatorNET.Tests.dll" -parallel none -noshadow "$@" | tee /tmp/brtests.log
+# Run from the test folder: the program keeps data.xml in the current folder.
+(cd "$out" && mono --debug xunit.console.exe BlazeRegulatorNET.Tests.dll -parallel none -noshadow "$@") | tee /tmp/brtests.log
 rc=${PIPESTATUS[0]}
 set -e
 awk '/Total: [0-9]+, Errors:/ {gsub(",",""); for (i = 1; i < NF; i++) { if ($i == "Total:") t += $(i+1); if ($i == "Errors:" || $i == "Failed:") f += $(i+1); if ($i == "Skipped:") s += $(i+1) } }

@@ -54,7 +54,7 @@ Partial Public Class frmStartup
     Dim LoggedRA As New Collections.Specialized.StringCollection
 
     'Join Messages
-    Dim JoinMessages As New Hashtable
+    Dim JoinMessages As New Hashtable(StringComparer.OrdinalIgnoreCase)
     ''' <summary>
     ''' Resolved against the executable's folder at construction, so the file is found regardless of
     ''' the current working directory.

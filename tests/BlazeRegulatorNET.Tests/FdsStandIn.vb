@@ -73,18 +73,19 @@ Public Class FdsStandIn
     End Function
 
     ''' <summary>Starts the program's form with a BRConfig.ini that points at this folder, and connects.</summary>
-    Public Function Connect(Optional ByVal extraSettings As String = "") As frmStartup
-        Dim form As frmStartup = Open(extraSettings)
+    Public Function Connect(Optional ByVal extraSettings As String = "", Optional ByVal remoteAdmins As String = Nothing) As frmStartup
+        Dim form As frmStartup = Open(extraSettings, remoteAdmins)
         form.mnuFileFDSConnect_Click(Nothing, Nothing)
         Capture(form, "No players")
         Return form
     End Function
 
     ''' <summary>Starts the program's form with a BRConfig.ini that points at this folder.</summary>
-    Public Function Open(Optional ByVal extraSettings As String = "") As frmStartup
-        For Each leftover As String In {"Bans.txt", "RemoteAdmin.txt", "warnings.brc", "BRConfig.ini"}
+    Public Function Open(Optional ByVal extraSettings As String = "", Optional ByVal remoteAdmins As String = Nothing) As frmStartup
+        For Each leftover As String In {"Bans.txt", "RemoteAdmin.txt", "warnings.brc", "BRConfig.ini", "jMessages.cfg", "data.xml"}
             IO.File.Delete(Path.Combine(Application.StartupPath, leftover))
         Next
+        If remoteAdmins IsNot Nothing Then IO.File.WriteAllText(Path.Combine(Application.StartupPath, "RemoteAdmin.txt"), remoteAdmins)
         IO.File.WriteAllText(Path.Combine(Application.StartupPath, "BRConfig.ini"),
             "[Settings]" & vbCrLf & "FDSDir=" & Folder & vbCrLf & "RenLogPath=" & Folder & vbCrLf &
             "FDSTalkPort=0" & vbCrLf & "GameMode=WOL" & vbCrLf & extraSettings & vbCrLf &
