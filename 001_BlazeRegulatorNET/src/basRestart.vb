@@ -7,12 +7,12 @@ Module basRestart
  '********************************************************************
     Public Sub RestartBR(ByVal frm As frmStartup)
 
-        ' Waits five seconds after closing the form, then starts a new copy with /autoconnect
-        ' before this one exits.
+        ' Waits five seconds after closing the form, then starts a new copy with /autoconnect and
+        ' the same BR config before this one exits.
         frm.Close()
         System.Threading.Thread.Sleep(5000)
         ' The quotes keep a path that contains spaces as one argument.
-        Shell(Chr(34) & Application.ExecutablePath & Chr(34) & " /autoconnect")
+        Shell(Chr(34) & Application.ExecutablePath & Chr(34) & " /autoconnect " & Chr(34) & frm.curBRINI & Chr(34))
         Application.Exit()
         End
 

@@ -11,8 +11,7 @@ Public Class FdsStandIn
 
     Public ReadOnly Folder As String = NewTempFolder()
     Private ReadOnly Server As Process
-    Private ReadOnly Output As New List(Of String)
-    Private Consumed As Integer
+    Private ReadOnly Output As New LineLog
     Private ReadOnly Forms As New List(Of frmStartup)
 
     Public Sub New(Optional ByVal start As Boolean = True)
@@ -33,7 +32,7 @@ Public Class FdsStandIn
         info.RedirectStandardInput = True
         info.RedirectStandardOutput = True
         Server = Process.Start(info)
-        AddHandler Server.OutputDataReceived, Sub(s, e) If e.Data IsNot Nothing Then SyncLock Output : Output.Add(e.Data) : End SyncLock
+        AddHandler Server.OutputDataReceived, Sub(s, e) If e.Data IsNot Nothing Then Output.Add(e.Data)
         Server.BeginOutputReadLine()
         Assert.True(WaitFor("listening"), "the FDS stand-in did not start")
     End Sub
@@ -51,25 +50,12 @@ Public Class FdsStandIn
     End Sub
 
     Public Function Lines() As String()
-        SyncLock Output
-            Return Output.ToArray
-        End SyncLock
+        Return Output.Lines
     End Function
 
     ''' <summary>Waits until the stand-in prints a line holding the text, after the last one waited for.</summary>
-    Public Function WaitFor(ByVal text As String) As Boolean
-        Dim until As Date = Now.AddSeconds(10)
-        Do While Now < until
-            Dim seen() As String = Lines()
-            For i As Integer = Consumed To seen.Length - 1
-                If seen(i).Contains(text) Then
-                    Consumed = i + 1
-                    Return True
-                End If
-            Next
-            Threading.Thread.Sleep(50)
-        Loop
-        Return False
+    Public Function WaitFor(ByVal text As String, Optional ByVal seconds As Integer = 10) As Boolean
+        Return Output.WaitFor(text, seconds)
     End Function
 
     ''' <summary>Starts the program's form with a BRConfig.ini that points at this folder, and connects.</summary>
@@ -82,6 +68,15 @@ Public Class FdsStandIn
 
     ''' <summary>Starts the program's form with a BRConfig.ini that points at this folder.</summary>
     Public Function Open(Optional ByVal extraSettings As String = "", Optional ByVal remoteAdmins As String = Nothing) As frmStartup
+        WriteConfig(extraSettings, remoteAdmins)
+        Dim form As New frmStartup
+        Forms.Add(form)
+        form.Show()
+        Return form
+    End Function
+
+    ''' <summary>Writes the BRConfig.ini beside the exe that points at this folder, and clears the other lists there.</summary>
+    Public Sub WriteConfig(Optional ByVal extraSettings As String = "", Optional ByVal remoteAdmins As String = Nothing)
         For Each leftover As String In {"Bans.txt", "RemoteAdmin.txt", "warnings.brc", "BRConfig.ini", "jMessages.cfg", "data.xml"}
             IO.File.Delete(Path.Combine(Application.StartupPath, leftover))
         Next
@@ -92,11 +87,7 @@ Public Class FdsStandIn
             "[Logging]" & vbCrLf & "Path=" & Application.StartupPath & "/logs/" & vbCrLf)
         Directory.CreateDirectory(Application.StartupPath & "/logs")
         Directory.CreateDirectory(Application.StartupPath & "/Results")
-        Dim form As New frmStartup
-        Forms.Add(form)
-        form.Show()
-        Return form
-    End Function
+    End Sub
 
     ''' <summary>One tick of the form's RenLog capture, once the stand-in has printed the text.</summary>
     Public Sub Capture(ByVal form As frmStartup, Optional ByVal text As String = Nothing)
