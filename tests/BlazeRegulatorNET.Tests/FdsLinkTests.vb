@@ -187,4 +187,20 @@ Public Class FdsLinkTests
             Assert.True(Now <= until, "the FDS did not start")
         End Using
     End Sub
+
+    <Fact>
+    Public Sub TheUpdateAndAnnounceTimersAskTheServer()
+        File.WriteAllLines(Path.Combine(Application.StartupPath, "AutoRotate.txt"), {"Visit %website"})
+        Using fds As New FdsStandIn
+            Dim form As frmStartup = fds.Connect("UserUrl=http://brserver.example")
+            CallPrivate(form, "tmrUpdateStats_Tick", Nothing, EventArgs.Empty)
+            Assert.True(fds.WaitFor("C&C mode active since"))
+            Assert.True(fds.WaitFor("No players"))
+            form.txtBRAutoRotateInterval.Text = "5"
+            CallPrivate(form, "tmrAutoRotate_Tick", Nothing, EventArgs.Empty)
+            Assert.True(fds.WaitFor("Host: Visit http://brserver.example"))
+            Assert.Equal(5 * 60 * 1000, form.tmrAutoRotate.Interval)
+        End Using
+        File.Delete(Path.Combine(Application.StartupPath, "AutoRotate.txt"))
+    End Sub
 End Class

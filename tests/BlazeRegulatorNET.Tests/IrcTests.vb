@@ -61,7 +61,7 @@ Public Class IrcTests
     End Sub
 
     <Fact>
-    Public Sub ACtcpPageLandsInThePageLog()
+    Public Sub CtcpRequestsArePagedOrAnsweredAndAKickedBotRejoins()
         Using fds As New FdsStandIn, op As New IrcUser(Nick("op"), Room)
             Dim form As frmStartup = Connect(fds, op)
             op.Send("PRIVMSG " & form.txtIRCNick.Text & " :" & ChrW(1) & "PAGE need a hand here" & ChrW(1))
@@ -70,6 +70,11 @@ Public Class IrcTests
                 Threading.Thread.Sleep(50)
             Loop
             Assert.Matches("^IRC: \[.+\] " & op.Nick & ": need a hand here", form.txtPAGELog.Text)
+            op.Send("PRIVMSG " & form.txtIRCNick.Text & " :" & ChrW(1) & "VERSION" & ChrW(1))
+            Assert.True(op.WaitFor(ChrW(1) & "Version BR .NET Irc Client 1.3.0" & ChrW(1)))
+            ' Kicked, the bot joins again.
+            op.Send("KICK " & op.Channel & " " & form.txtIRCNick.Text & " :out")
+            Assert.True(op.WaitFor(":" & form.txtIRCNick.Text & "!~" & form.txtIRCNick.Text & "@127.0.0.1 JOIN", 20))
         End Using
     End Sub
 
@@ -95,10 +100,11 @@ Public Class IrcTests
     End Sub
 
     <Fact>
-    Public Sub OnlyOpsCommandWhenCommandsAreOpOnly()
+    Public Sub JoinersAreWelcomedAndOnlyOpsCommandWhenCommandsAreOpOnly()
         Using fds As New FdsStandIn, op As New IrcUser(Nick("op"), Room)
             Dim form As frmStartup = Connect(fds, op, "IRCPublicRoomCommands=True")
             Using guest As New IrcUser(Nick("guest"), op.Channel)
+                Assert.True(guest.WaitFor("Welcome to the BR.Net moderated Server channel " & guest.Nick))
                 guest.Say("!kick Bob")
                 op.Say("!time")
                 Assert.True(op.WaitFor("NOTICE " & op.Nick))
