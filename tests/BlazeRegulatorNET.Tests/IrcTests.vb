@@ -11,12 +11,21 @@ Public Class IrcTests
         Return name & Guid.NewGuid.ToString("N").Substring(0, 6)
     End Function
 
+    ''' <summary>The bot's nick, the room's own.</summary>
+    Private Shared Function Bot(ByVal op As IrcUser) As String
+        Return "BRBot" & op.Channel.Substring(3, 4)
+    End Function
+
+    ''' <summary>BR config lines that send the bot to ngircd and the op's room.</summary>
+    Private Shared Function BotSettings(ByVal op As IrcUser) As String
+        Return "EnableIRCStream=True" & vbCrLf & "IRCStreamServer=127.0.0.1" & vbCrLf & "IRCStreamPort=6667" & vbCrLf &
+               "IRCStreamRoom=" & op.Channel & vbCrLf & "IRCStreamNick=" & Bot(op)
+    End Function
+
     ''' <summary>Connects the form with its bot in the op's channel, and brings Bob (GDI) and Carol (Nod) into the game.</summary>
     Private Shared Function Connect(ByVal fds As FdsStandIn, ByVal op As IrcUser, Optional ByVal settings As String = "") As frmStartup
-        Dim bot As String = "BRBot" & op.Channel.Substring(3, 4)
-        Dim form As frmStartup = fds.Connect("EnableIRCStream=True" & vbCrLf & "IRCStreamServer=127.0.0.1" & vbCrLf & "IRCStreamPort=6667" & vbCrLf &
-                                             "IRCStreamRoom=" & op.Channel & vbCrLf & "IRCStreamNick=" & bot & vbCrLf & settings)
-        Assert.True(op.WaitFor(":" & bot & "!"), "the bot did not join")
+        Dim form As frmStartup = fds.Connect(BotSettings(op) & vbCrLf & settings)
+        Assert.True(op.WaitFor(":" & Bot(op) & "!"), "the bot did not join")
         ' One at a time: the form announces only the last player who joined before a player list.
         For Each player As String In {"Bob GDI", "Carol Nod"}
             fds.Send("join " & player)
@@ -168,9 +177,8 @@ Public Class IrcTests
     Public Sub RestartBrComesBackAndConnectsAgain()
         Using fds As New FdsStandIn, op As New IrcUser(Nick("op"), Room)
             ' The program as its own process, since !restartbr ends it and starts it again.
-            Dim bot As String = "BRBot" & op.Channel.Substring(3, 4)
-            fds.WriteConfig("EnableIRCStream=True" & vbCrLf & "IRCStreamServer=127.0.0.1" & vbCrLf & "IRCStreamPort=6667" & vbCrLf &
-                            "IRCStreamRoom=" & op.Channel & vbCrLf & "IRCStreamNick=" & bot)
+            Dim bot As String = IrcTests.Bot(op)
+            fds.WriteConfig(BotSettings(op))
             Dim exe As String = Path.Combine(Application.StartupPath, "BlazeRegulatorNET.exe")
             Dim program As Process = Process.Start(New ProcessStartInfo("mono", Chr(34) & exe & Chr(34) & " /autoconnect") With {.UseShellExecute = False})
             Try
