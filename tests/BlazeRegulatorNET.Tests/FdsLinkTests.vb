@@ -180,11 +180,7 @@ Public Class FdsLinkTests
             Dim form As frmStartup = fds.Open
             Click(form.mnuFileRunFDSNormal)
             Dim renLog As String = fds.Folder & "RenLog_" & Month(Now) & "-" & DateAndTime.Day(Now) & "-" & Year(Now) & ".txt"
-            Dim until As Date = Now.AddSeconds(10)
-            Do Until (File.Exists(renLog) AndAlso File.ReadAllText(renLog).Contains("Loading level C&C_Field.mix")) OrElse Now > until
-                Threading.Thread.Sleep(100)
-            Loop
-            Assert.True(Now <= until, "the FDS did not start")
+            Assert.True(Eventually(Function() File.Exists(renLog) AndAlso File.ReadAllText(renLog).Contains("Loading level C&C_Field.mix")), "the FDS did not start")
         End Using
     End Sub
 

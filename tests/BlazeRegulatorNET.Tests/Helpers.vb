@@ -15,6 +15,16 @@ Public Module Helpers
         CallPrivate(control, "OnClick", EventArgs.Empty)
     End Sub
 
+    ''' <summary>Polls the condition for up to ten seconds; gives whether it came true.</summary>
+    Public Function Eventually(ByVal condition As Func(Of Boolean)) As Boolean
+        Dim until As Date = Now.AddSeconds(10)
+        Do Until condition()
+            If Now > until Then Return False
+            Threading.Thread.Sleep(50)
+        Loop
+        Return True
+    End Function
+
     Public Function NewTempFolder() As String
         Dim folder As String = Path.Combine(Path.GetTempPath, "brtest_" & Guid.NewGuid.ToString("N")) & Path.DirectorySeparatorChar
         Directory.CreateDirectory(folder)

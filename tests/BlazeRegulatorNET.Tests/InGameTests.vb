@@ -138,14 +138,11 @@ Public Class InGameTests
             Dim stubs As String = Path.GetFullPath(Path.Combine(Application.StartupPath, "../../../../../stubs/notepad"))
             Environment.SetEnvironmentVariable("PATH", stubs & ":" & Environment.GetEnvironmentVariable("PATH"))
             Click(form.mnuHelpReadMe)
-            Dim until As Date = Now.AddSeconds(10)
-            Dim shown As Boolean = False
-            Do Until shown OrElse Now > until
-                Dim check As Process = Process.Start(New ProcessStartInfo("pgrep", "-f ""xmessage .*readme.txt""") With {.UseShellExecute = False})
-                check.WaitForExit()
-                shown = check.ExitCode = 0
-                Threading.Thread.Sleep(100)
-            Loop
+            Dim shown As Boolean = Eventually(Function()
+                                                   Dim check As Process = Process.Start(New ProcessStartInfo("pgrep", "-f ""xmessage .*readme.txt""") With {.UseShellExecute = False})
+                                                   check.WaitForExit()
+                                                   Return check.ExitCode = 0
+                                               End Function)
             Process.Start("pkill", "xmessage").WaitForExit()
             Assert.True(shown, "no window shows readme.txt")
         End Using

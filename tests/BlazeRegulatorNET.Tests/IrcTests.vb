@@ -74,10 +74,7 @@ Public Class IrcTests
         Using fds As New FdsStandIn, op As New IrcUser(Nick("op"), Room)
             Dim form As frmStartup = Connect(fds, op)
             op.Send("PRIVMSG " & form.txtIRCNick.Text & " :" & ChrW(1) & "PAGE need a hand here" & ChrW(1))
-            Dim until As Date = Now.AddSeconds(10)
-            Do Until form.txtPAGELog.Text.Contains("need a hand") OrElse Now > until
-                Threading.Thread.Sleep(50)
-            Loop
+            Eventually(Function() form.txtPAGELog.Text.Contains("need a hand"))
             Assert.Matches("^IRC: \[.+\] " & op.Nick & ": need a hand here", form.txtPAGELog.Text)
             op.Send("PRIVMSG " & form.txtIRCNick.Text & " :" & ChrW(1) & "VERSION" & ChrW(1))
             Assert.True(op.WaitFor(ChrW(1) & "Version BR .NET Irc Client 1.3.0" & ChrW(1)))
