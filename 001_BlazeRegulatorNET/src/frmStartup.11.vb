@@ -218,13 +218,13 @@ Partial Public Class frmStartup
                                                         ckAdminWarningKeyword.Checked = False
                                                     End If
                                                 Case "AutoRotateMsg"
-                                                    Dim chatcounter As Integer = Rnd(UBound(AutoRotateText)) + 1
+                                                    Dim chatcounter As Integer = Int(Rnd() * (UBound(AutoRotateText) + 1)) + 1
                                                     If strParameter = "" Or Not IsNumeric(strParameter) Then    'Print random - no args
-                                                        FDSTalk.FDSSendMessage(chatcounter & ". " & FillPublicVariables(AutoRotateText(chatcounter), strParameter, strPlayer))
+                                                        FDSTalk.FDSSendMessage(chatcounter & ". " & FillPublicVariables(AutoRotateText(chatcounter - 1), strParameter, strPlayer))
                                                     ElseIf CInt(strParameter) <= UBound(AutoRotateText) + 1 And CInt(strParameter) > 0 Then 'Requests specific message
                                                         FDSTalk.FDSSendMessage(FillPublicVariables(AutoRotateText(strParameter - 1), strParameter, strPlayer))
                                                     Else    'was out of range, print random
-                                                        FDSTalk.FDSSendMessage(chatcounter & ". " & FillPublicVariables(AutoRotateText(chatcounter), strParameter, strPlayer))
+                                                        FDSTalk.FDSSendMessage(chatcounter & ". " & FillPublicVariables(AutoRotateText(chatcounter - 1), strParameter, strPlayer))
                                                     End If
                                                 Case "StartVote"
                                                     StartVote(FillPublicVariables(CommandNode.SelectSingleNode("success").InnerText, strParameter, strPlayer), FillPublicVariables(CommandNode.SelectSingleNode("failure").InnerText, strParameter, strPlayer))
@@ -325,11 +325,11 @@ Partial Public Class frmStartup
                                         ckAdminWarningKeyword.Checked = False
                                     End If
                                 Case "AutoRotateMsg"
-                                    Dim chatcounter As Integer = Rnd(UBound(AutoRotateText)) + 1
+                                    Dim chatcounter As Integer = Int(Rnd() * (UBound(AutoRotateText) + 1)) + 1
                                     If strParameter = "" Or Not IsNumeric(strParameter) Then
-                                        FDSTalk.FDSSendMessage(chatcounter & ". " & AutoRotateText(chatcounter))
+                                        FDSTalk.FDSSendMessage(chatcounter & ". " & AutoRotateText(chatcounter - 1))
                                     Else
-                                        FDSTalk.FDSSendMessage(AutoRotateText(strParameter))
+                                        FDSTalk.FDSSendMessage(AutoRotateText(strParameter - 1))
                                     End If
                                 Case "StartVote"
                                     FDSTalk.FDSSendMessage(FillPublicVariables(CommandNode.SelectSingleNode("message").InnerText, strParameter, strPlayer))

@@ -22,10 +22,15 @@ Public Class InGameTests
 
     <Fact>
     Public Sub EachTypeOfCommandDoesWhatItsEntrySays()
+        File.WriteAllLines(Path.Combine(Application.StartupPath, "AutoRotate.txt"), {"First news", "Second news"})
         Using fds As New FdsStandIn
             Dim form As frmStartup = Join(fds, "")
             Say(fds, form, "Carol", "!help")
             Assert.True(fds.WaitFor("Host: Current in game command list:  !help,"))
+            Say(fds, form, "Carol", "!rotatemsg 2")
+            Assert.True(fds.WaitFor("Host: Second news"))
+            Say(fds, form, "Carol", "!rotatemsg")
+            Assert.True(Eventually(Function() fds.Lines.Any(Function(l) l.EndsWith("Host: 1. First news") OrElse l.EndsWith("Host: 2. Second news"))))
             Say(fds, form, "Bob", "!amsg attention please")
             Assert.True(fds.WaitFor("Host: attention please"))
             Say(fds, form, "Bob", "!timelimit 45")
