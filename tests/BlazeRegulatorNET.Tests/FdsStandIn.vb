@@ -15,7 +15,7 @@ Public Class FdsStandIn
     Private ReadOnly Forms As New List(Of frmStartup)
 
     Public Sub New(Optional ByVal start As Boolean = True)
-        Dim built As String = Path.GetFullPath(Path.Combine(Application.StartupPath, "../../../../../stubs/renegadeserver/bin/Debug/net48"))
+        Dim built As String = Stubs("renegadeserver/bin/Debug/net48")
         For Each file As String In Directory.GetFiles(built, "*", SearchOption.AllDirectories)
             If Path.GetFileName(file).StartsWith("results") OrElse Path.GetFileName(file).StartsWith("RenLog") OrElse file.Contains("/Data/") Then Continue For
             Dim target As String = Folder & file.Substring(built.Length + 1)
@@ -100,9 +100,11 @@ Public Class FdsStandIn
         For Each form As frmStartup In Forms
             form.Close()
         Next
-        ' Ends a copy that the program started itself (Run FDS Normal).
-        Process.Start("pkill", "-f " & Folder).WaitForExit()
-        If Server Is Nothing Then Exit Sub
+        If Server Is Nothing Then
+            ' Ends a copy that the program started itself (Run FDS Normal).
+            EndProcessesHolding(Folder)
+            Exit Sub
+        End If
         Try
             Server.StandardInput.WriteLine("quit")
             If Not Server.WaitForExit(3000) Then Server.Kill()

@@ -15,14 +15,32 @@ Public Module Helpers
         CallPrivate(control, "OnClick", EventArgs.Empty)
     End Sub
 
-    ''' <summary>Polls the condition for up to ten seconds; gives whether it came true.</summary>
-    Public Function Eventually(ByVal condition As Func(Of Boolean)) As Boolean
-        Dim until As Date = Now.AddSeconds(10)
+    ''' <summary>Polls the condition for up to ten seconds (or the seconds given); gives whether it came true.</summary>
+    Public Function Eventually(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 10) As Boolean
+        Dim until As Date = Now.AddSeconds(seconds)
         Do Until condition()
             If Now > until Then Return False
             Threading.Thread.Sleep(50)
         Loop
         Return True
+    End Function
+
+    ''' <summary>A folder or file under stubs/, from the tests' build folder.</summary>
+    Public Function Stubs(ByVal part As String) As String
+        Return Path.GetFullPath(Path.Combine(Application.StartupPath, "../../../../../stubs", part))
+    End Function
+
+    ''' <summary>Ends, each by its id, the processes whose command line matches the pattern; gives whether there were any.</summary>
+    Public Function EndProcessesHolding(ByVal pattern As String) As Boolean
+        Dim pgrep As Process = Process.Start(New ProcessStartInfo("pgrep", "-f """ & pattern & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim ids() As String = pgrep.StandardOutput.ReadToEnd.Split({ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries)
+        For Each id As String In ids
+            Try
+                Process.GetProcessById(CInt(id)).Kill()
+            Catch ' it has ended meanwhile
+            End Try
+        Next
+        Return ids.Length > 0
     End Function
 
     Public Function NewTempFolder() As String

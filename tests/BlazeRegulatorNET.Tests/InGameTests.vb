@@ -140,16 +140,10 @@ Public Class InGameTests
     Public Sub HelpReadMeShowsTheReadme()
         Using fds As New FdsStandIn(False)
             Dim form As frmStartup = fds.Open
-            Dim stubs As String = Path.GetFullPath(Path.Combine(Application.StartupPath, "../../../../../stubs/notepad"))
-            Environment.SetEnvironmentVariable("PATH", stubs & ":" & Environment.GetEnvironmentVariable("PATH"))
+            Environment.SetEnvironmentVariable("PATH", Stubs("notepad") & ":" & Environment.GetEnvironmentVariable("PATH"))
             Click(form.mnuHelpReadMe)
-            Dim shown As Boolean = Eventually(Function()
-                                                   Dim check As Process = Process.Start(New ProcessStartInfo("pgrep", "-f ""xmessage .*readme.txt""") With {.UseShellExecute = False})
-                                                   check.WaitForExit()
-                                                   Return check.ExitCode = 0
-                                               End Function)
-            Process.Start("pkill", "xmessage").WaitForExit()
-            Assert.True(shown, "no window shows readme.txt")
+            ' Shown if a window shows this folder's readme.txt; it is ended at once.
+            Assert.True(Eventually(Function() EndProcessesHolding("xmessage .*" & Application.StartupPath & "/readme.txt")), "no window shows readme.txt")
         End Using
     End Sub
 End Class

@@ -86,7 +86,7 @@ Public Class IrcTests
 
     <Fact>
     Public Sub LocateAndWolStatsAskTheChatServers()
-        Dim chat As Process = Process.Start(New ProcessStartInfo("mono", """" & Path.GetFullPath(Path.Combine(Application.StartupPath, "../../../../../stubs/wolchat/bin/Debug/net48/wolchat.exe")) & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim chat As Process = Process.Start(New ProcessStartInfo("mono", """" & Stubs("wolchat/bin/Debug/net48/wolchat.exe") & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
         Try
             Assert.Contains("Chat server stand-in", chat.StandardOutput.ReadLine)
             Using fds As New FdsStandIn, op As New IrcUser(Nick("op"), Room)
@@ -187,7 +187,9 @@ Public Class IrcTests
                 Assert.True(op.WaitFor(":" & bot & "!~" & bot & "@127.0.0.1 JOIN", 40))
                 Assert.True(fds.WaitFor("Host: BR.NET online...", 10))
             Finally
-                Process.Start("pkill", "-f " & exe).WaitForExit()
+                If Not program.HasExited Then program.Kill()
+                ' The copy that !restartbr started.
+                EndProcessesHolding(exe)
             End Try
         End Using
     End Sub

@@ -18,17 +18,15 @@ Public Class LineLog
     End Function
 
     Public Function WaitFor(ByVal text As String, Optional ByVal seconds As Integer = 10) As Boolean
-        Dim until As Date = Now.AddSeconds(seconds)
-        Do
-            Dim all() As String = Lines()
-            For i As Integer = Consumed To all.Length - 1
-                If all(i).Contains(text) Then
-                    Consumed = i + 1
-                    Return True
-                End If
-            Next
-            Threading.Thread.Sleep(50)
-        Loop While Now < until
-        Return False
+        Return Eventually(Function()
+                              Dim all() As String = Lines()
+                              For i As Integer = Consumed To all.Length - 1
+                                  If all(i).Contains(text) Then
+                                      Consumed = i + 1
+                                      Return True
+                                  End If
+                              Next
+                              Return False
+                          End Function, seconds)
     End Function
 End Class
