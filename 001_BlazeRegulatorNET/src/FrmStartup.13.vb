@@ -312,14 +312,17 @@ Partial Public Class frmStartup
                 If UBound(CmdArg) > 0 Then
                     If Not (Players Is Nothing) Then
                         Dim x As Integer
+                        Dim found As Boolean
                         For x = 0 To Players.PlayerCount
                             If Players(x).Name.ToLower = CmdArg(1).ToLower Then
 
                                 IRC.Notice(Chr(2) & Players(x).ID & ". " & Chr(2) & Players(x).Name & Space(5) & "Side: " & Players(x).CurTeam & Space(5) & "Score: " & Players(x).CurScore & Space(5) & "Ping: " & Players(x).Ping, user)
+                                found = True
                                 x = Players.PlayerCount
 
                             End If
                         Next
+                        If Not found Then IRC.Notice(Chr(2) & "Player " & CmdArg(1) & " not found" & Chr(2), user)
                     Else
                         IRC.Notice(Chr(2) & "Player " & CmdArg(1) & " not found" & Chr(2), user)
                     End If
@@ -385,8 +388,8 @@ Partial Public Class frmStartup
                 IRC.SendPM(Chr(2) & "Game Status: " & CurStatus & Chr(2), user)
                 IRC.SendPM(Chr(2) & "BR .Net Has Been Running Since: " & UpSinceTime & Chr(2), user)
 
-                IRC.SendPM(Chr(2) & "Operating System: " & m_siOSVersion.Platform.ToString & " (" & m_siOSVersion.Version.Major & "." & m_siOSVersion.Version.Minor & "." & m_siOSVersion.Version.Revision & "." & m_siOSVersion.Version.Build & ")" & Chr(2), user)
-                IRC.SendPM(Chr(2) & "Microsoft .NET: " & Environment.Version.Major & "." & Environment.Version.Minor & "." & Environment.Version.Revision & "." & Environment.Version.Build & Chr(2), user)
+                IRC.SendPM(Chr(2) & "Operating System: " & m_siOSVersion.Platform.ToString & " (" & m_siOSVersion.Version.Major & "." & m_siOSVersion.Version.Minor & "." & m_siOSVersion.Version.Build & "." & m_siOSVersion.Version.Revision & ")" & Chr(2), user)
+                IRC.SendPM(Chr(2) & "Microsoft .NET: " & Environment.Version.Major & "." & Environment.Version.Minor & "." & Environment.Version.Build & "." & Environment.Version.Revision & Chr(2), user)
 
                 IRC.SendPM(Chr(2) & "Physical Memory Free - " & Format((MS.dwAvailPhys / 1024), "#,###") & "/" & Format((MS.dwTotalPhys / 1024), "#,###") & " KB (" & CLng(MS.dwAvailPhys / MS.dwTotalPhys * 100) & "%)" & Chr(2), user)
                 IRC.SendPM(Chr(2) & "Virtual Memory Free  - " & Format((MS.dwAvailVirtual / 1024), "#,###") & "/" & Format((MS.dwTotalVirtual / 1024), "#,###") & " KB (" & CLng(MS.dwAvailVirtual / MS.dwTotalVirtual * 100) & "%)" & Chr(2), user)
@@ -543,7 +546,7 @@ Partial Public Class frmStartup
                         FDSTalk.FDSSendMessage("Player " & CmdArg(1) & " has recieved warning " & Warning.GetWarning(CmdArg(1)) & "/" & Chr(53) & " from the server administration.")
 
                         If CInt(Warning.GetWarning(CmdArg(1))) >= 5 Then
-                            FDSTalk.FDSKickPlayer(CmdArg(1))
+                            FDSTalk.FDSKickPlayer(Players.GetPlayerID(CmdArg(1)))
                             FDSTalk.FDSSendMessage(CmdArg(1) & " has exceeded the maximum number of warnings(5) and has been kicked")
                             Warning.ClearWarning(CmdArg(1))
                         End If

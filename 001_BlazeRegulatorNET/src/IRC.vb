@@ -13,6 +13,10 @@ Public Class IRC
        ''' </summary>
        Dim userHash As Hashtable = New Hashtable() 'Create a new empty hashtable
        Dim m_userhash As Hashtable = New Hashtable()
+       ''' <summary>
+       ''' The end of the last read that had no line break yet; the next read goes on from it.
+       ''' </summary>
+       Private sPartLine As String = ""
        Private WithEvents IRCClient As New IRCSocket
        Private bChannelModerated As Boolean = False
        Private bConnected As Boolean = False
@@ -184,6 +188,7 @@ Public Class IRC
 
        Private Sub IRCClient_Connected() Handles IRCClient.Connected
            bConnected = True
+           sPartLine = ""
            ' Registration sends NICK and then USER. The server's 376 or 422 reply after this
            ' raises IRC_Connected.
            IRCClient.SendString("NICK " & sNick & vbCrLf)
@@ -199,9 +204,12 @@ Public Class IRC
        End Sub
        Private Sub IRCClient_DataArrival(ByVal strString As String) Handles IRCClient.DataArrival
 
-           Dim strTemp = strString
+           ' A line cut off at the end of a read waits for its rest in the next one.
+           Dim strTemp = sPartLine & strString
+           sPartLine = Mid(strTemp, InStrRev(strTemp, vbLf) + 1)
+           strTemp = Left(strTemp, InStrRev(strTemp, vbLf))
            ' Splitting on LF alone leaves the CR on the end of each line, so the last token of
-           ' every line ends in CR. A chunk that ends in LF also yields a trailing empty piece,
+           ' every line ends in CR. The text now ends in LF, which yields a trailing empty piece,
            ' which has no second token and is skipped.
            Dim arrTemp() As String = Split(strTemp, vbLf)
 
@@ -247,6 +255,10 @@ Public Class IRC
                        ' gets the 324 reply that sets the moderation flag.
                        RaiseEvent IRC_Connected()
                        IRCClient.SendString("MODE " & Room & vbCrLf)
+                   Case "433" 'NICK IN USE
+                       ' Token 3 is the nick refused. The alternate is tried once; if it is taken
+                       ' too, registration stops there.
+                       If arrTemp2(3) <> sAltNick Then IRCClient.SendString("NICK " & sAltNick & vbCrLf)
                    Case "372" 'MOTD
                        ' Token 3 is ":-", which Substring(2) removes, so the text keeps one
                        ' leading space.
@@ -328,7 +340,8 @@ Public Class IRC
                        IRCClient.SendString("NAMES " & Room & vbCrLf)
                        '=========================================================================================
                    Case "QUIT"
-                       RaiseEvent IRC_Quit(StripUserFromInfo(arrTemp2(0)), Combined(arrTemp2, 1))
+                       ' Tokens are "prefix QUIT :reason". Mid drops the reason's colon.
+                       RaiseEvent IRC_Quit(StripUserFromInfo(arrTemp2(0)), Mid(Combined(arrTemp2, 2), 2))
                        IRCClient.SendString("NAMES " & Room & vbCrLf)
                        '=================================================================================================
                    Case "PART"
@@ -370,8 +383,6 @@ Public Class IRC
                        RaiseEvent IRC_IRC_Error(Combined(arrTemp2, 3).Substring(1).Trim)
                    Case "421"
 
-                   Case Else
-                       RaiseEvent IRC_Raw_Recieved(strRaw)
                End Select
 
                RaiseEvent IRC_Raw_Recieved(strRaw)
@@ -513,7 +524,7 @@ SkipLine:
 
        End Sub
        Public Sub Part(ByVal channels As String, ByVal Reason As String)
-           IRCClient.SendString("part " & StripLineBreaks(channels) & " " & StripLineBreaks(Reason) & vbCrLf)
+           IRCClient.SendString("part " & StripLineBreaks(channels) & " :" & StripLineBreaks(Reason) & vbCrLf)
        End Sub
        Public Sub Quit(ByVal Reason As String)
            IRCClient.SendString("QUIT :" & StripLineBreaks(Reason) & vbCrLf)
@@ -549,7 +560,7 @@ SkipLine:
                    IRCClient.SendString("NICK " & sNick & vbCrLf)
                    IRCClient.SendString("AUTHSERV" & " AUTH " & password & vbCrLf)
                Case "X"
-                   IRCClient.SendString("PRIVMSG" & " X login " & sNick & " " & password & vbCrLf)
+                   IRCClient.SendString("PRIVMSG" & " X " & Chr(58) & "login " & sNick & " " & password & vbCrLf)
                Case "Q"
                    IRCClient.SendString("PRIVMSG" & " Q " & Chr(58) & "AUTH " & sNick & " " & password & vbCrLf)
            End Select

@@ -104,8 +104,8 @@ Public Class PlayerInfo
         If player = "" Then
             Return "0"
         End If
-        ' A list must be loaded first, because LBound on Nothing throws. No match returns Nothing,
-        ' while an empty name returns "0".
+        ' No match, or no list loaded, returns Nothing, while an empty name returns "0".
+        If sPlayerInfoString Is Nothing Then Return Nothing
         For s = LBound(sPlayerInfoString) To UBound(sPlayerInfoString)
             ' This is a case-sensitive substring test, and the first line containing the text
             ' wins. "Bob" matches a "Bobby" line that comes earlier.
@@ -125,7 +125,7 @@ Public Class PlayerInfo
             Return "127.0.0.1"
         End If
 
-        If player <> "" Then
+        If player <> "" AndAlso sPlayerInfoString IsNot Nothing Then
             For s = LBound(sPlayerInfoString) To UBound(sPlayerInfoString)
                 If InStr(sPlayerInfoString(s), player) Then
                     Dim I As PlayerInfoStruct = GetPlayer(s)
@@ -142,14 +142,14 @@ Public Class PlayerInfo
     Public Function GetPlayerTeam(ByVal player As String) As String
         Dim s As Integer
 
-        If player Is Nothing Then Exit Function
+        If player Is Nothing OrElse sPlayerInfoString Is Nothing Then Exit Function
 
         For s = 0 To UBound(sPlayerInfoString)
-            ' The match is case-insensitive. GDI is tested before NOD on each line, and no match
-            ' returns Nothing.
-            If InStr(sPlayerInfoString(s).ToLower, player.ToLower) <> 0 AndAlso InStr(sPlayerInfoString(s).ToLower, "gdi") <> 0 Then
+            ' The match is case-insensitive. The team is the word before the first tab, GDI is
+            ' tested before NOD on each line, and no match returns Nothing.
+            If InStr(sPlayerInfoString(s).ToLower, player.ToLower) <> 0 AndAlso InStr(sPlayerInfoString(s).ToLower, " gdi" & vbTab) <> 0 Then
                 Return "GDI"
-            ElseIf InStr(sPlayerInfoString(s).ToLower, player.ToLower) <> 0 AndAlso InStr(sPlayerInfoString(s).ToLower, "nod") <> 0 Then
+            ElseIf InStr(sPlayerInfoString(s).ToLower, player.ToLower) <> 0 AndAlso InStr(sPlayerInfoString(s).ToLower, " nod" & vbTab) <> 0 Then
                 Return "NOD"
             End If
         Next

@@ -50,9 +50,11 @@ Public Class PlayerWarning
 
             FileClose(1)
         Catch ex As Exception
+            FileClose(1)
             Console.WriteLine(ex.Message.ToString)
+            Return False
         End Try
-        ' Returns True even when writing failed. Errors go only to the console.
+        ' Returns False when writing failed. Errors go only to the console.
         Return True
     End Function
 
@@ -80,6 +82,7 @@ Public Class PlayerWarning
                 FileClose(1)
             End If
         Catch ex As Exception
+            FileClose(1)
             Console.WriteLine(ex.Message.ToString)
         Finally
         End Try

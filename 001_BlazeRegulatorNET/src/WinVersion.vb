@@ -99,7 +99,7 @@ Public Module WinVersion
                                     Select Case osinfo.wProductType
                                         Case VER_NT_WORKSTATION
                                             ver = WindowsVersion.Windows_2000_Pro
-                                        Case VER_NT_SERVER
+                                        Case Else
                                             ver = WindowsVersion.Windows_2000_Server
                                     End Select
                                 Case 1

@@ -2,8 +2,8 @@ Imports System.Net.Sockets
 Imports System.Net
 
 ''' <summary>
-''' Serves one browser connection. Each completed read is handled as one whole HTTP request. After a
-''' GET is answered, the connection is closed.
+''' Serves one browser connection. The reads up to the blank line after the headers are handled as one
+''' HTTP request. After a GET is answered, the connection is closed.
 ''' </summary>
 Public Class clsWebClient
 
@@ -77,9 +77,9 @@ Public Class clsWebClient
     End Sub
 
     ''' <summary>
-    ''' Each byte is widened to one Char with no text decoding. ProcessCommand runs once, at the
-    ''' last byte of the slice, so every read is processed as a complete request and mobjText is
-    ''' empty afterwards.
+    ''' Each byte is widened to one Char with no text decoding. At the last byte of the slice,
+    ''' ProcessCommand runs once the text holds the blank line that ends the headers, and mobjText
+    ''' is empty afterwards; until then the next read adds to it.
     ''' </summary>
     Private Sub BuildString(ByVal Bytes() As Byte, ByVal offset As Integer, ByVal count As Integer)
         Dim iCnt As Integer
@@ -89,8 +89,10 @@ Public Class clsWebClient
             If iCnt = offset + count - 1 Then
                 ' this is our last byte for this command line
                 mobjText.Append(ChrW(Bytes(iCnt)))
-                ProcessCommand(mobjText.ToString)
-                mobjText = New Text.StringBuilder
+                If mobjText.ToString.Contains(vbCrLf & vbCrLf) Then
+                    ProcessCommand(mobjText.ToString)
+                    mobjText = New Text.StringBuilder
+                End If
             Else
                 mobjText.Append(ChrW(Bytes(iCnt)))
             End If
@@ -125,9 +127,9 @@ Public Class clsWebClient
             BuildString(marData, 0, iCharCount)
 
         Catch ex As Exception
-            ' Errors from EndRead or request handling are dropped here, and the Finally still
-            ' decides whether to read again.
+            ' An error from EndRead or request handling ends the connection: the Finally closes it.
             Console.WriteLine("Error")
+            CloseMe()
         Finally
             ' Request handling ends with CloseMe, which sets bDisconnect, so after a response this
             ' path closes the socket instead of reading again.
@@ -189,7 +191,8 @@ Public Class clsWebClient
 
     ''' <summary>
     ''' The first line must be "method URL version". Fewer than three space-separated parts throws,
-    ''' is logged, and no response is sent. Methods other than GET get no response at all.
+    ''' is logged, and the connection is closed with no response. Methods other than GET get no
+    ''' response at all.
     ''' </summary>
     Private Sub ProcessCommand(ByVal strCommand As String)
 
@@ -219,6 +222,7 @@ Public Class clsWebClient
 
         Catch ex As Exception
             Console.WriteLine(ex.ToString)
+            CloseMe()
         End Try
 
     End Sub
@@ -345,9 +349,9 @@ Public Class clsWebClient
                 Dim strPath As String = "/"
 
                 ' Starting the search at index 2 skips the leading slash, so "/embed/x.png" gives
-                ' strPath "/embed". A one-segment path such as "/index.htm" keeps "/" and gets an
-                ' empty 200 response.
-                If strURL_Check.IndexOf("/", 2) > 0 Then
+                ' strPath "/embed". The root and a one-segment path such as "/index.htm" keep "/"
+                ' and get an empty 200 response.
+                If strURL_Check.Length > 2 AndAlso strURL_Check.IndexOf("/", 2) > 0 Then
                     strPath = Microsoft.VisualBasic.Left(strURL_Check, strURL_Check.IndexOf("/", 2))
                 End If
 
@@ -360,9 +364,7 @@ Public Class clsWebClient
                         ' Embeded System.Reflection.Assembly files
 
                         If EmbeddedFileExists(strURL_Check.Remove(0, strURL_Check.LastIndexOf("/") + 1)) = False Then
-                            ' Send 301 Moved Permanently
-                            StatusCode = "HTTP/1.0 301 Moved Permanently"
-                            AppendHeader = "Location: " & vbCrLf
+                            StatusCode = "HTTP/1.0 404 Not Found"
 
                         End If
 
@@ -418,8 +420,8 @@ Public Class clsWebClient
                         End If
 
                         ' Example: Name "/logs/a.txt" splits into Name "/logs" and RelativePath
-                        ' "/a.txt".
-                        If Name.IndexOf("/", 2) > 0 Then
+                        ' "/a.txt". A bare "/" matches no entry.
+                        If Name.Length > 2 AndAlso Name.IndexOf("/", 2) > 0 Then
                             RelativePath = Name.Remove(0, Name.IndexOf("/", 2))
                             Name = Microsoft.VisualBasic.Left(Name, Name.IndexOf("/", 2))
                         End If
@@ -640,11 +642,11 @@ Public Class clsWebClient
 
     ''' <summary>
     ''' FileMode.Open throws if the file is missing. The exception reaches ProcessCommand after the
-    ''' headers were sent.
+    ''' headers were sent. The file is only read, and may be open for writing elsewhere.
     ''' </summary>
     Private Function SendLocalFile(ByVal FileName As String) As Boolean
 
-        Dim stream As System.IO.Stream = New System.IO.FileStream(FileName, IO.FileMode.Open)
+        Dim stream As System.IO.Stream = New System.IO.FileStream(FileName, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite)
         Dim reader As System.IO.StreamReader
 
         If stream Is Nothing = False Then
@@ -652,14 +654,16 @@ Public Class clsWebClient
             Dim buffer(1024) As Byte
             Dim br As Integer
 
-            Do
-                br = stream.Read(buffer, 0, 1024)
+            Try
+                Do
+                    br = stream.Read(buffer, 0, 1024)
 
-                nsSocket.Write(buffer, 0, br)
-                nsSocket.Flush()
-            Loop Until br = 0
-
-            stream.Close()
+                    nsSocket.Write(buffer, 0, br)
+                    nsSocket.Flush()
+                Loop Until br = 0
+            Finally
+                stream.Close()
+            End Try
         Else
             StatusCode = "HTTP/1.0 404 Not Found"
             SendData("Error 404 Not Found")

@@ -11,8 +11,11 @@ Public Class clsWebServer
     Private mobjWebServerThread As Thread
     Private mobjWebListener As TcpListener
     Public mcolWebClients As New Hashtable
-    Public ValidUsername As String = "Administrator"
-    Public ValidPassword As String = "123456"
+    ''' <summary>
+    ''' The web admin's account, from the [WebAdmin] section of the BR config (LoadBRConfig).
+    ''' </summary>
+    Public ValidUsername As String
+    Public ValidPassword As String
 
     Public Sub New(ByVal Server As Object)
         mobjServer = Server

@@ -158,8 +158,8 @@ Partial Public Class frmStartup
 
         Dim cntr As Integer
         Dim RenBuff() As String
-        ' This keeps retrying while the log file exists and cannot be read. It stops only after a
-        ' full read and delete, or once the file is gone.
+        ' This stops after a full read and delete, or at the first failure to read or delete, which
+        ' leaves the file to the capture timer.
         Do While (True)
             Try
                 Dim sWrite As StreamReader = New StreamReader(strPath)
@@ -177,7 +177,7 @@ Partial Public Class frmStartup
                 Kill(strPath)
                 Exit Do
             Catch
-                If File.Exists(strPath) Then : Else : Exit Do : End If
+                Exit Do
             End Try
         Loop
 
@@ -268,7 +268,8 @@ Partial Public Class frmStartup
                             ' A mask keeps only the text before its first "*" and compares it as a
                             ' prefix of the player's IP, so "127.0.*" compares the first 6
                             ' characters, "127.0.", and matches any address starting with them.
-                            If RemoteAdminList(i).IPArray(k).Substring(0, asterixloc) = Players.GetPlayerIp(pName).Substring(0, asterixloc) Then
+                            ' Left gives a shorter IP whole, which then does not match.
+                            If RemoteAdminList(i).IPArray(k).Substring(0, asterixloc) = Strings.Left(Players.GetPlayerIp(pName), asterixloc) Then
                                 Return RemoteAdminList(i).AccessLevel
                             End If
                         Else
@@ -338,12 +339,15 @@ Partial Public Class frmStartup
                 ' Each line is name,IsTemp,AccessLevel followed by zero or more IP masks. A comma
                 ' inside any field would shift the fields that follow it.
                 strParams = Split(CurLine, ",")
-                ' Lines with an empty first field are skipped and do not use up an index.
-                If strParams(0) = Nothing = True Then : Else
+                ' Lines with an empty first field, fewer than three fields or a level that is not a
+                ' number are skipped and do not use up an index.
+                If strParams(0) = Nothing OrElse UBound(strParams) < 2 OrElse Not IsNumeric(strParams(2)) Then : Else
                     ReDim Preserve RemoteAdminList(0 To ccount)
                     RemoteAdminList(ccount).pName = strParams(0)
                     RemoteAdminList(ccount).IsTemp = CBool(strParams(1))
                     RemoteAdminList(ccount).AccessLevel = CInt(strParams(2))
+                    ' An entry without masks gets an empty array, so the loops over it run zero times.
+                    ReDim RemoteAdminList(ccount).IPArray(-1)
                     For loopcount = 3 To UBound(strParams)
                         ReDim Preserve RemoteAdminList(ccount).IPArray(0 To loopcount - 3)
                         RemoteAdminList(ccount).IPArray(loopcount - 3) = strParams(loopcount)
@@ -426,9 +430,9 @@ Partial Public Class frmStartup
     End Sub
 
     Private Sub btRemoteAdminSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btRemoteAdminSave.Click
-        ' Saving needs a name, an access level and at least one IP mask. Otherwise nothing happens
-        ' and the fields keep their text.
-        If txtRemoteAdminAccess.Text = "" Or txtRemoteAdminPname.Text = "" Or lstRemoteAdminIp.Items.Count = 0 Then : Exit Sub : End If
+        ' Saving needs a name, a numeric access level and at least one IP mask. Otherwise nothing
+        ' happens and the fields keep their text.
+        If Not IsNumeric(txtRemoteAdminAccess.Text) Or txtRemoteAdminPname.Text = "" Or lstRemoteAdminIp.Items.Count = 0 Then : Exit Sub : End If
         If NewAdmin = True Then
             ' A password applies only to new admins. It must be blank or at least 8 characters
             ' after trimming.

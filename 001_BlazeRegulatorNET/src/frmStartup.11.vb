@@ -11,9 +11,9 @@ Partial Public Class frmStartup
 
     Private Sub mnuRemoteAdminRemove_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuRemoteAdminRemove.Click
         Try
-            If CurSelAdmin <> 0 Then
+            If CurSelAdmin <> -1 Then
                 RemoveRemoteAdmin(lvRemoteAdmin.Items(CurSelAdmin).Text)
-                CurSelAdmin = 0
+                CurSelAdmin = -1
                 txtRemoteAdminPname.Text = ""
                 txtRemoteAdminAccess.Text = ""
                 ckRemoteAdminIsTemp.Checked = False
@@ -37,7 +37,7 @@ Partial Public Class frmStartup
         For Each CommandNode As Xml.XmlNode In CommandList
             chatbuffer = chatbuffer & " " & CommandNode.Attributes("syntax").Value & ", "
         Next CommandNode
-        GetCommandList = chatbuffer.Substring(0, Len(chatbuffer) - 1)
+        GetCommandList = chatbuffer.Substring(0, Len(chatbuffer) - 2)
     End Function
 
     Private Function GetCommandList(ByVal access As Integer) As String
@@ -51,7 +51,7 @@ Partial Public Class frmStartup
                 chatbuffer = chatbuffer & " " & CommandNode.Attributes("syntax").Value & ", "
             End If
         Next CommandNode
-        GetCommandList = chatbuffer.Substring(0, Len(chatbuffer) - 1)
+        GetCommandList = chatbuffer.Substring(0, Len(chatbuffer) - 2)
     End Function
 
     Public Function ProcessRemoteCommand(ByVal strCommand As String, ByVal Access As Integer, Optional ByVal strParameter As String = "", Optional ByVal strDefault As String = "", Optional ByVal strPlayer As String = "") As String
@@ -326,7 +326,8 @@ Partial Public Class frmStartup
                                     End If
                                 Case "AutoRotateMsg"
                                     Dim chatcounter As Integer = Int(Rnd() * (UBound(AutoRotateText) + 1)) + 1
-                                    If strParameter = "" Or Not IsNumeric(strParameter) Then
+                                    ' Like the macro branch, a number out of range gets a random message.
+                                    If strParameter = "" OrElse Not IsNumeric(strParameter) OrElse CInt(strParameter) > UBound(AutoRotateText) + 1 OrElse CInt(strParameter) <= 0 Then
                                         FDSTalk.FDSSendMessage(chatcounter & ". " & AutoRotateText(chatcounter - 1))
                                     Else
                                         FDSTalk.FDSSendMessage(AutoRotateText(strParameter - 1))

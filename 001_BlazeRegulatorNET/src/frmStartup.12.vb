@@ -151,7 +151,7 @@ Partial Public Class frmStartup
             Exit Sub
         End If
 
-        If txtIRCServerPort.Text = "" Then
+        If Not IsNumeric(txtIRCServerPort.Text) Then
             MsgBox("No Port selected for IRC")
             ckIRCEnableStream.Checked = False
             Exit Sub
@@ -164,8 +164,7 @@ Partial Public Class frmStartup
         End If
 
         IRC.Server = txtIRCServerName.Text
-        ' CInt throws on a non-numeric port, and this line sits outside the Try below; the checks
-        ' above catch only an empty port.
+        ' The check above lets only a number reach CInt, which sits outside the Try below.
         IRC.Port = CInt(txtIRCServerPort.Text)
 
         ' An empty IRCNick falls back to the game nickname with a [BR] prefix, e.g. "Host" becomes
@@ -175,9 +174,8 @@ Partial Public Class frmStartup
         Else
             IRC.NickName = IRCNick
         End If
-        ' The fixed seed makes the first Next() value the same on every run, so AltNickName gets
-        ' an identical suffix each time.
-        Dim rn As Random = New Random(5000)
+        ' The time-based seed gives AltNickName another suffix on each run.
+        Dim rn As Random = New Random()
         IRC.AltNickName = txtFDSNickName.Text & rn.Next().ToString
         IRC.Email = "ircbot@mail.example"
         IRC.Version = "BR .NET Irc Client 1.3.0"

@@ -237,7 +237,7 @@ Partial Public Class frmStartup
         FileOpen(Prt, fJoinMessages, OpenMode.Input)
         Do Until EOF(Prt)
             Dim Lin As String = LineInput(Prt)
-            Dim parr() = Split(Lin, "||")
+            Dim parr() = Split(Lin, "||", 2)
             JoinMessages.Add(parr(0), parr(1))
         Loop
         FileClose(Prt)

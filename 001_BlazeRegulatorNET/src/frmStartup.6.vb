@@ -21,7 +21,7 @@ Partial Public Class frmStartup
                 ' Only the text before "Renegade.exe" is used. If that name is absent, InStr gives
                 ' 0, the length becomes -1, Substring throws, and the Catch returns "". A missing
                 ' key also lands there, because Key is Nothing and the late-bound GetValue throws.
-                GetRenegadeDirectory = RenegadeLoc.Substring(1, InStr(RenegadeLoc, "Renegade.exe") - 1)
+                GetRenegadeDirectory = RenegadeLoc.Substring(0, InStr(RenegadeLoc, "Renegade.exe") - 1)
                 Exit Function
             Else
                 GetRenegadeDirectory = ""

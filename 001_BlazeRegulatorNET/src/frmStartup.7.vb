@@ -226,6 +226,8 @@ Partial Public Class frmStartup
             chkPublicCommands.Checked = ini.ReadString("Settings", "IRCPublicRoomCommands", "False")
             WebURL = ini.ReadString("Settings", "UserUrl", "http://www.serveradmin.example")
             WebForums = ini.ReadString("Settings", "UserForums", "http://forums.serveradmin.example")
+            WebServer.ValidUsername = ini.ReadString("WebAdmin", "User", "Administrator")
+            WebServer.ValidPassword = ini.ReadString("WebAdmin", "Password", "123456")
 
             'BR Logging
             txtLogPath.Text = ini.ReadString("Logging", "Path", Application.StartupPath & "\Logs\")

@@ -166,9 +166,10 @@ Partial Public Class frmStartup
         Dim blnKeywordFound As Boolean
 
         For i = 0 To lstAdminKeywordList.Items.Count - 1
-            ' InStr matches anywhere in the text, so a keyword inside a longer word also counts.
-            ' The loop does not stop early, and several hits still give only one warning or kick.
-            If InStr(strText, lstAdminKeywordList.Items(i)) <> 0 Then
+            ' InStr matches anywhere in the text and in any case, so a keyword inside a longer word
+            ' also counts. The loop does not stop early, and several hits still give only one
+            ' warning or kick.
+            If InStr(strText, lstAdminKeywordList.Items(i), CompareMethod.Text) <> 0 Then
                 blnKeywordFound = True
             End If
         Next
@@ -396,7 +397,7 @@ Partial Public Class frmStartup
             Warning.LoadWarnings()
 
             'Read the DataSet in from the XML file.
-            F = New IO.FileStream("data.xml", IO.FileMode.Open)
+            F = New IO.FileStream(Application.StartupPath & "\data.xml", IO.FileMode.Open)
             dsData.ReadXML(F)
             F.Close()
 
@@ -405,6 +406,7 @@ Partial Public Class frmStartup
         Catch ex As Exception
             Dim strMessage As String
             strMessage = ex.Message.ToString & "- Main Loadup"
+            If F IsNot Nothing Then F.Close()
             MsgBox(strMessage)
         End Try
     End Sub
@@ -429,7 +431,7 @@ Partial Public Class frmStartup
 
         Try
             'Save the DataSet per user session
-            Dim F As New IO.FileStream("data.xml", IO.FileMode.Create)
+            Dim F As New IO.FileStream(Application.StartupPath & "\data.xml", IO.FileMode.Create)
             dsData.WriteXML(F)
             F.Close()
         Catch ex As IO.IOException
@@ -527,7 +529,7 @@ Partial Public Class frmStartup
         ' At least one map must stay in the rotation, so the last map cannot be removed.
         If lstGameMaps.Items.Count > 1 Then
             If lstGameMaps.SelectedIndex = -1 Then Exit Sub
-            lstGameMaps.Items.Remove(lstGameMaps.Items(lstGameMaps.SelectedIndex))
+            lstGameMaps.Items.RemoveAt(lstGameMaps.SelectedIndex)
         Else
             MsgBox("You need at least one map in rotation...", MsgBoxStyle.Information, "n00b Detection Enabled...")
         End If

@@ -102,6 +102,10 @@ Partial Public Class frmStartup
                             FileSystem.Kill(CurrentRenLogName)
                         Catch
                         End Try
+                    Else
+                        ' The server still holds the log: the next tick tries again.
+                        tmrServerCapture.Enabled = True
+                        Exit Sub
                     End If
 
                 End Try
@@ -128,6 +132,9 @@ Partial Public Class frmStartup
                 bl = UBound(strResult)
 
                 For iResult = 0 To bl
+                    ' A line that cannot be handled, such as a game_info answer cut off at the end
+                    ' of this batch, is passed over and the lines after it are still handled.
+                    Try
                     strResult(iResult) = strResult(iResult).Replace("&", "+")
                     strResult(iResult) = strResult(iResult).Replace("connection", "c0nnection")
                     strRegInput = GetCommandType(strResult(iResult))
@@ -353,6 +360,8 @@ Partial Public Class frmStartup
                         Case TypeInput.LoadingPercent
 
                     End Select
+                    Catch
+                    End Try
                 Next
             Catch ex
             Finally
@@ -367,7 +376,8 @@ Partial Public Class frmStartup
         'Description: Check the server's status
         'Return: Nothing
         If IsConnected Then
-            tmrUpdateStats.Interval = CInt(CDbl(txtBRPlayerUpdateRate.Text) * 1000)
+            ' An empty, non-numeric or zero rate keeps the interval the timer has.
+            If Val(txtBRPlayerUpdateRate.Text) > 0 Then tmrUpdateStats.Interval = CInt(CDbl(txtBRPlayerUpdateRate.Text) * 1000)
             FDSTalk.FDSSendGameInfo()
             FDSTalk.FDSSendPlayerInfo()
         End If

@@ -272,10 +272,10 @@ Partial Public Class frmStartup
     Private RemoteAdminList() As RemoteAdmins
     Private NewAdmin As Boolean
     ''' <summary>
-    ''' Starts at 0, which is also the index of the first entry in RemoteAdminList, so a value of
-    ''' zero alone does not mean that no admin is selected.
+    ''' Starts at -1, which means that no admin is selected; 0 is the first entry in
+    ''' RemoteAdminList.
     ''' </summary>
-    Private CurSelAdmin As Integer
+    Private CurSelAdmin As Integer = -1
     Private JoinMessage As String
     ''' <summary>
     ''' Components added to this container are disposed together with it. A component created

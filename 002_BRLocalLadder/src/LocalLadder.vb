@@ -118,6 +118,8 @@ Public Class LocalLadder
         Dim B() As String
 
         Dim NodGDI() As String
+        ' False once a row could not be written to the database.
+        Dim Written As Boolean = True
         FileW = FreeFile()
 
         If Dir(FileName) <> "" Then
@@ -176,7 +178,7 @@ Public Class LocalLadder
                                 PlayerLadder.Nod = 1
                             End If
 
-                            Call UpdateDB(PlayerLadder)
+                            If UpdateDB(PlayerLadder) = False Then Written = False
                             ' Resetting clears the GDI and Nod flags so the previous player's team
                             ' does not carry into the next row.
                             PlayerLadder = Nothing
@@ -192,7 +194,7 @@ Public Class LocalLadder
                 FileClose(FileW)
             End Try
 
-            Return True
+            Return Written
         End If
         Return False
     End Function
@@ -400,7 +402,8 @@ Public Class LocalLadder
         Dim SQL As String
 
         Dim ConnString As String = s_dbconnstring
-        ' A row whose ladder value is not numeric is skipped without writing anything.
+        ' A row whose ladder value is not numeric is skipped without writing anything. True only
+        ' once the row is written.
         If Not IsNumeric(PI.Ladder) Then Return False
         Try
             conn = New System.Data.OleDb.OleDbConnection(ConnString)
@@ -444,6 +447,7 @@ Public Class LocalLadder
             cmdLadder.Parameters.Add("pName", OleDbType.VarWChar).Value = IIf(PI.PlayerName Is Nothing, "", PI.PlayerName)
             conn.Open()
             cmdLadder.ExecuteNonQuery()
+            UpdateDB = True
 
         Catch e As Exception
 
