@@ -6,7 +6,7 @@ export MONO_IOMAP=all
 dotnet build BlazeRegulatorNET.slnx -nologo -v q -clp:ErrorsOnly
 out=tests/BlazeRegulatorNET.Tests/bin/Debug/net48
 set +e
-# Run from the test folder: the program keeps data.xml in the current folder.
+# Run from the test folder, where the runner sits beside the program.
 (cd "$out" && mono --debug xunit.console.exe BlazeRegulatorNET.Tests.dll -parallel none -noshadow "$@") | tee /tmp/brtests.log
 rc=${PIPESTATUS[0]}
 set -e

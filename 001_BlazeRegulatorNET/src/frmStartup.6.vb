@@ -11,8 +11,8 @@ Partial Public Class frmStartup
         Try
             MyRegistryObject = Microsoft.Win32.Registry.LocalMachine
             ' The full path is split into key and value name by GetKeyFromString and
-            ' GetSubKeyFromString. The 0 is the writable argument, so the key is opened read-only.
-            Dim Key As Object = MyRegistryObject.OpenSubKey(GetKeyFromString("SOFTWARE\Westwood\Renegade\InstallPath"), 0)
+            ' GetSubKeyFromString. False is the writable argument, so the key is opened read-only.
+            Dim Key As Object = MyRegistryObject.OpenSubKey(GetKeyFromString("SOFTWARE\Westwood\Renegade\InstallPath"), False)
             Dim RenegadeLoc As String = Key.GetValue(GetSubKeyFromString("SOFTWARE\Westwood\Renegade\InstallPath"), "")
 
             Key.Close()
@@ -37,7 +37,7 @@ Partial Public Class frmStartup
         Try
 
             MyRegistryObject = Microsoft.Win32.Registry.LocalMachine
-            Dim Key As Object = MyRegistryObject.opensubkey(GetKeyFromString("SOFTWARE\Westwood\RenegadeFDS\InstallPath"), 0)
+            Dim Key As Object = MyRegistryObject.opensubkey(GetKeyFromString("SOFTWARE\Westwood\RenegadeFDS\InstallPath"), False)
             Dim RenegadeLoc As String = Key.getvalue(GetSubKeyFromString("SOFTWARE\Westwood\RenegadeFDS\InstallPath"), "")
 
             Key.close()

@@ -28,6 +28,11 @@ Public Class FdsLinkTests
             fds.Capture(form, "[Team] Alice")
             Assert.Contains("Bob: hello all", form.rtfServerEvents.Text)
             Assert.Contains("[Team] Alice: go left", form.rtfServerEvents.Text)
+            ' Read as a game_info answer that ends too soon, a line leaves the rest of its batch.
+            fds.Send("say Bob sniper mode active since noon")
+            fds.Send("say Alice hi all")
+            fds.Capture(form, "Alice: hi all")
+            Assert.Contains("Alice: hi all", form.rtfServerEvents.Text)
 
             Click(form.btGameInfo)
             fds.Capture(form, "Nod : ")
@@ -120,8 +125,8 @@ Public Class FdsLinkTests
                 fds.Capture(form, "Bob purchased a vehicle")
                 Assert.True(fds.WaitFor("Bob has recieved a warning for purchasing a vehicle"))
             Next
-            fds.Send("say Alice all noobs here")
-            fds.Capture(form, "Alice: all noobs")
+            fds.Send("say Alice all NOOBS here")
+            fds.Capture(form, "Alice: all NOOBS")
             Assert.True(fds.WaitFor("Host: Alice is out"))
             Assert.True(fds.WaitFor("Player Alice left the game"))
 

@@ -2,8 +2,9 @@
 ''' In-game "!" commands of Commands.xml, remote admins, votes and join messages, through the FDS stand-in.
 ''' </summary>
 Public Class InGameTests
-    ' Bob is a head mod (level 1) from this machine; Carol and Dave are players (level 5).
-    Private Const Admins As String = "Bob,False,1,127.0.0.*" & vbCrLf
+    ' Bob is a head mod (level 1) from this machine; Carol is a mod (2) only from another network, so
+    ' here she and Dave are players (level 5).
+    Private Const Admins As String = "Bob,False,1,127.0.0.*" & vbCrLf & "Carol,False,2,192.168.100.*" & vbCrLf
 
     Private Shared Function Join(ByVal fds As FdsStandIn, ByVal settings As String) As frmStartup
         Dim form As frmStartup = fds.Connect("AllowRemoteAdmin=True" & vbCrLf & settings, Admins)
@@ -31,6 +32,9 @@ Public Class InGameTests
             Assert.True(fds.WaitFor("Host: Second news"))
             Say(fds, form, "Carol", "!rotatemsg")
             Assert.True(Eventually(Function() fds.Lines.Any(Function(l) l.EndsWith("Host: 1. First news") OrElse l.EndsWith("Host: 2. Second news"))))
+            ' Past the last message, one is picked at random.
+            Say(fds, form, "Carol", "!rotatemsg 9")
+            Assert.True(fds.WaitFor(" news"))
             Say(fds, form, "Bob", "!amsg attention please")
             Assert.True(fds.WaitFor("Host: attention please"))
             Say(fds, form, "Bob", "!timelimit 45")
@@ -133,6 +137,19 @@ Public Class InGameTests
             Assert.DoesNotContain("Carol left", String.Join(vbLf, fds.Lines))
             Say(fds, form, "Bob", "!kick Carol")
             Assert.True(fds.WaitFor("Player Carol left the game"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheRemoteAdminTabRemovesTheSelectedAdmin()
+        Using fds As New FdsStandIn(False)
+            Dim form As frmStartup = fds.Open(remoteAdmins:=Admins)
+            form.TabControl1.SelectedTab = form.tbRemoteAdmin
+            form.lvRemoteAdmin.Items(0).Selected = True
+            Click(form.mnuRemoteAdminRemove)
+            Dim saved As String = File.ReadAllText(Path.Combine(Application.StartupPath, "RemoteAdmin.txt"))
+            Assert.DoesNotContain("Bob", saved)
+            Assert.Contains("Carol", saved)
         End Using
     End Sub
 

@@ -171,6 +171,48 @@ Public Class IrcTests
     End Sub
 
     <Fact>
+    Public Sub TheClientTriesTheAlternateNickJoinsSplitLinesAndFramesWhatItSends()
+        Dim server As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        server.Start()
+        Dim bot As New IRC With {.Server = "127.0.0.1", .Port = CType(server.LocalEndpoint, Net.IPEndPoint).Port,
+                                 .NickName = "BRBot", .AltNickName = "BRBot2", .Email = "bot@mail.example"}
+        Dim heard As New LineLog
+        AddHandler bot.IRC_Chat, Sub(user, message) heard.Add("chat " & user & ": " & message)
+        AddHandler bot.IRC_Quit, Sub(user, reason) heard.Add("quit " & user & ": " & reason)
+        AddHandler bot.IRC_Raw_Recieved, Sub(raw) heard.Add("raw " & raw)
+        bot.ConnectToServer()
+        Using client As Net.Sockets.TcpClient = server.AcceptTcpClient, reader As New StreamReader(client.GetStream)
+            client.ReceiveTimeout = 10000
+            Dim send = Sub(line As String)
+                           Dim data() As Byte = Text.Encoding.ASCII.GetBytes(line)
+                           client.GetStream.Write(data, 0, data.Length)
+                       End Sub
+            Assert.Equal("NICK BRBot", reader.ReadLine)
+            reader.ReadLine()
+            send(":irc 433 * BRBot :Nickname is already in use" & vbCrLf)
+            Assert.Equal("NICK BRBot2", reader.ReadLine)
+            ' One line in two reads.
+            send(":bob!b@h PRIVMSG #br :hello the")
+            Threading.Thread.Sleep(300)
+            send("re all" & vbCrLf & ":irc 251 BRBot2 :2 users" & vbCrLf & ":bob!b@h QUIT :gone home" & vbCrLf)
+            Assert.True(heard.WaitFor("chat bob: hello there all"))
+            Assert.True(heard.WaitFor("quit bob: gone home"))
+            Assert.Single(heard.Lines, Function(l) l.StartsWith("raw irc 251"))
+
+            bot.NSIdentify("secret", "X")
+            bot.Part("#br", "going offline now")
+            Dim sent As New List(Of String)
+            Do
+                sent.Add(reader.ReadLine)
+            Loop Until sent.Last.StartsWith("part")
+            Assert.Contains("PRIVMSG X :login BRBot secret", sent)
+            Assert.Equal("part #br :going offline now", sent.Last)
+        End Using
+        bot.DisconnectFromServer()
+        server.Stop()
+    End Sub
+
+    <Fact>
     Public Sub RestartBrComesBackAndConnectsAgain()
         Using fds As New FdsStandIn, op As New IrcUser(Nick("op"), Room)
             ' The program as its own process, since !restartbr ends it and starts it again.

@@ -83,7 +83,7 @@ Public Class LadderTests
     End Sub
 
     <Fact>
-    Public Sub AShortResultsFileIsConsumedWithoutWriting()
+    Public Sub AResultsFileThatIsShortOrNotWrittenGivesFalse()
         Dim lad As LocalLadder = NewLadder(LocalLadder.DBType.MS_ACCESS)
         Dim missing As String = lad.AppPath & "results_none.txt"
         Assert.False(lad.ProcessLadder(missing))
@@ -93,6 +93,10 @@ Public Class LadderTests
         Assert.False(File.Exists(shortFile))
         Assert.True(File.Exists(lad.AppPath & "Results/results0.txt"))
         Assert.Null(lad.GetPlayers)
+
+        ' Rows the database does not take make it False too.
+        lad.DB_Table = "NoSuchTable"
+        Assert.False(lad.ProcessLadder(Results(lad.AppPath, "1 Bob 5 2 2.50 00:20:00 500 2 20 GDI")))
     End Sub
 
     <Fact>

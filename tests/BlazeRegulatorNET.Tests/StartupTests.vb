@@ -65,6 +65,10 @@ Public Class StartupTests
     <Fact>
     Public Sub PlayerInfoReadsANameWithSpaces()
         Dim players As New PlayerInfo
+        ' Before a list is read, nobody is found.
+        Assert.Null(players.GetPlayerID("Bob"))
+        Assert.Equal("", players.GetPlayerIp("Bob"))
+        Assert.Null(players.GetPlayerTeam("Bob"))
         players.StartList()
         players.AddPlayer("[10:00:00] 1 Bob 100 GDI" & vbTab & "20" & vbTab & "10.0.0.5;4000 30 00:10:00")
         players.AddPlayer("[10:00:00] 2 Big Bad Wolf 250 Nod" & vbTab & "45" & vbTab & "10.0.0.6;4001 12 00:20:00")
@@ -79,6 +83,16 @@ Public Class StartupTests
         Assert.Equal("00:20:00", wolf.ToS)
         Assert.Equal("Bob", players(0).Name)
         Assert.Equal("10.0.0.6", players.GetPlayerIp("Big Bad Wolf"))
+    End Sub
+
+    <Fact>
+    Public Sub TheGameFolderIsTheInstallPathWithoutItsExe()
+        Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\Westwood\Renegade").SetValue("InstallPath", "C:\Westwood\Renegade\Renegade.exe")
+        Try
+            Assert.Equal("C:\Westwood\Renegade\", New frmStartup().GetRenegadeDirectory)
+        Finally
+            Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\Westwood\Renegade")
+        End Try
     End Sub
 
     <Fact>
