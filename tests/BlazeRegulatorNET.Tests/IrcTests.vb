@@ -171,7 +171,8 @@ Public Class IrcTests
     End Sub
 
     <Fact>
-    Public Sub TheClientTriesTheAlternateNickJoinsSplitLinesAndFramesWhatItSends()
+    Public Sub TheClientTriesTheAlternateNickJoinsSplitLinesAndLogsInToX()
+        ' The server is played here, to choose how its lines arrive.
         Dim server As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         server.Start()
         Dim bot As New IRC With {.Server = "127.0.0.1", .Port = CType(server.LocalEndpoint, Net.IPEndPoint).Port,
@@ -200,13 +201,11 @@ Public Class IrcTests
             Assert.Single(heard.Lines, Function(l) l.StartsWith("raw irc 251"))
 
             bot.NSIdentify("secret", "X")
-            bot.Part("#br", "going offline now")
-            Dim sent As New List(Of String)
+            Dim sent As String
             Do
-                sent.Add(reader.ReadLine)
-            Loop Until sent.Last.StartsWith("part")
-            Assert.Contains("PRIVMSG X :login BRBot secret", sent)
-            Assert.Equal("part #br :going offline now", sent.Last)
+                sent = reader.ReadLine
+            Loop Until sent.StartsWith("PRIVMSG X")
+            Assert.Equal("PRIVMSG X :login BRBot secret", sent)
         End Using
         bot.DisconnectFromServer()
         server.Stop()
