@@ -4,7 +4,7 @@ Imports MySqlConnector
 ''' The ladder library on its two kinds of database: a SQLite file (MS Access type) and MariaDB (My Sql type).
 ''' </summary>
 Public Class LadderTests
-    Private Shared ReadOnly Schema As String = File.ReadAllText(Path.Combine(Application.StartupPath, "../../../../../002_BRLocalLadder/src/Ladder.sql"))
+    Private Shared ReadOnly Schema As String = File.ReadAllText(Path.Combine(Application.StartupPath, "../../../../../BRLocalLadder/src/Ladder.sql"))
 
     ''' <summary>A ladder on a fresh table, with its own folder for the archived results.</summary>
     Friend Shared Function NewLadder(ByVal type As LocalLadder.DBType) As LocalLadder
