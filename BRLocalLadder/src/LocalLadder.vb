@@ -112,12 +112,12 @@ Public Class LocalLadder
 #Region "Public Functions"
     Function ProcessLadder(ByVal FileName As String) As Boolean
         Dim PlayerLadder As PlayerLadderInfo
-        Dim A() As String, FileW As Integer
+        Dim Rows() As String, FileW As Integer
         Dim tmpLine As Integer = 0
         Dim i, j As Integer
-        Dim B() As String
+        Dim Words() As String
 
-        Dim NodGDI() As String
+        Dim Tokens() As String
         ' False once a row could not be written to the database.
         Dim Written As Boolean = True
         FileW = FreeFile()
@@ -128,8 +128,8 @@ Public Class LocalLadder
 
                 FileOpen(FileW, FileName, OpenMode.Input)
                 While Not EOF(FileW)
-                    ReDim Preserve A(tmpLine)
-                    A(tmpLine) = LineInput(FileW)
+                    ReDim Preserve Rows(tmpLine)
+                    Rows(tmpLine) = LineInput(FileW)
                     tmpLine += 1
                 End While
                 FileClose(FileW)
@@ -138,25 +138,25 @@ Public Class LocalLadder
                 ' file that is too short is consumed.
                 File.Copy(FileName, GetNextResults)
                 File.Delete(FileName)
-                If UBound(A) >= 6 Then
+                If UBound(Rows) >= 6 Then
 
                     ' Rows 5 through the second-to-last are player rows; the first five lines and
                     ' the last line are skipped.
-                    For tmpLine = 5 To UBound(A) - 1
+                    For tmpLine = 5 To UBound(Rows) - 1
                         j = 0
                         ' Holds at most 11 tokens; a longer row throws, which ends the loop and
                         ' returns False after earlier rows were already written.
-                        ReDim NodGDI(10)
-                        If InStr(A(tmpLine), "Loading") = 0 Then
+                        ReDim Tokens(10)
+                        If InStr(Rows(tmpLine), "Loading") = 0 Then
                             ' A " - " placeholder becomes " 0 " so an empty column still yields a
                             ' token and later fields keep their positions; "#" becomes a space so
                             ' it splits off the token it was attached to.
-                            A(tmpLine) = Replace(A(tmpLine), " - ", " 0 ")
-                            A(tmpLine) = Replace(A(tmpLine), "#", " ")
-                            B = Split(A(tmpLine), " ")
-                            For i = 0 To UBound(B)
-                                If B(i) <> "" Then
-                                    NodGDI(j) = B(i)
+                            Rows(tmpLine) = Replace(Rows(tmpLine), " - ", " 0 ")
+                            Rows(tmpLine) = Replace(Rows(tmpLine), "#", " ")
+                            Words = Split(Rows(tmpLine), " ")
+                            For i = 0 To UBound(Words)
+                                If Words(i) <> "" Then
+                                    Tokens(j) = Words(i)
                                     j = j + 1
                                 End If
                             Next
@@ -164,15 +164,15 @@ Public Class LocalLadder
                             ' Fields are taken by token position (1 name, 2 kills, 3 deaths, 4
                             ' ratio, 6 score, 7 ladder, 9 team), so a player name containing
                             ' spaces shifts every later field.
-                            PlayerLadder.PlayerName = NodGDI(1)
-                            PlayerLadder.Kill = NodGDI(2)
-                            PlayerLadder.Deaths = NodGDI(3)
-                            PlayerLadder.Ratio = NodGDI(4)
-                            PlayerLadder.Score = NodGDI(6)
-                            PlayerLadder.Ladder = NodGDI(7)
+                            PlayerLadder.PlayerName = Tokens(1)
+                            PlayerLadder.Kill = Tokens(2)
+                            PlayerLadder.Deaths = Tokens(3)
+                            PlayerLadder.Ratio = Tokens(4)
+                            PlayerLadder.Score = Tokens(6)
+                            PlayerLadder.Ladder = Tokens(7)
                             PlayerLadder.Rank = 0
                             ' Any team other than "GDI" is counted as Nod.
-                            If NodGDI(9) = "GDI" Then
+                            If Tokens(9) = "GDI" Then
                                 PlayerLadder.GDI = 1
                             Else
                                 PlayerLadder.Nod = 1
@@ -206,15 +206,13 @@ Public Class LocalLadder
         Dim Cnt As Integer
         Dim conn As OleDbConnection
         Dim SQL As String
-        Dim ConnString As String
 
         ' If LadderID matches no row, Rank keeps the requested value and PlayerName is left unset.
         tmpLadder.Rank = LadderID 'hold information as a Rank for storage
         SQL = "Select * from " & s_dbtable & " ORDER BY pLadder DESC, pScore DESC"
-        ConnString = s_dbconnstring
 
         Try
-            conn = New OleDbConnection(ConnString)
+            conn = New OleDbConnection(s_dbconnstring)
             cmdLadder = New OleDbCommand(SQL, conn)
             conn.Open()
             dataLadder = cmdLadder.ExecuteReader()
@@ -261,7 +259,6 @@ Public Class LocalLadder
         Dim Cnt As Integer
         Dim conn As OleDbConnection
         Dim SQL As String
-        Dim ConnString As String
 
         tmpLadder.PlayerName = PlayerName
         ' An unknown name returns an empty structure.
@@ -269,11 +266,10 @@ Public Class LocalLadder
 
 
         SQL = "Select * from " & s_dbtable & " ORDER BY pLadder DESC, pScore DESC"
-        ConnString = s_dbconnstring
 
         Try
-            conn = New System.Data.OleDb.OleDbConnection(ConnString)
-            cmdLadder = New System.Data.OleDb.OleDbCommand(SQL, conn)
+            conn = New OleDbConnection(s_dbconnstring)
+            cmdLadder = New OleDbCommand(SQL, conn)
             conn.Open()
             dataLadder = cmdLadder.ExecuteReader()
 
@@ -320,17 +316,16 @@ Public Class LocalLadder
     Function GetPlayers() As String()
         Dim cmdLadder As OleDbCommand
         Dim dataLadder As OleDbDataReader
-        Dim SQL As String, ConnString As String
+        Dim SQL As String
         Dim Names() As String
         Dim cnt As Integer
 
         SQL = "Select pName from " & s_dbtable & " ORDER BY pLadder DESC, pScore DESC"
-        ConnString = s_dbconnstring
         cnt = 0
 
         Dim conn As OleDbConnection
         Try
-            conn = New OleDbConnection(ConnString)
+            conn = New OleDbConnection(s_dbconnstring)
             cmdLadder = New OleDbCommand(SQL, conn)
             conn.Open()
             dataLadder = cmdLadder.ExecuteReader()
@@ -363,16 +358,15 @@ Public Class LocalLadder
     Private Function PlayerExist(ByVal pName As String) As Boolean
         Dim cmdLadder As OleDbCommand
         Dim dataLadder As OleDbDataReader
-        Dim SQL As String, ConnString As String
+        Dim SQL As String
 
         ' A null name is searched as an empty string.
         If pName Is Nothing Then pName = ""
         SQL = "Select pName from " & s_dbtable & " WHERE pName = ?"
-        ConnString = s_dbconnstring
 
         Dim conn As OleDbConnection
         Try
-            conn = New OleDbConnection(ConnString)
+            conn = New OleDbConnection(s_dbconnstring)
             cmdLadder = New OleDbCommand(SQL, conn)
             cmdLadder.Parameters.Add("pName", OleDbType.VarWChar).Value = pName
             conn.Open()
@@ -401,12 +395,11 @@ Public Class LocalLadder
         Dim cmdLadder As OleDbCommand
         Dim SQL As String
 
-        Dim ConnString As String = s_dbconnstring
         ' A row whose ladder value is not numeric is skipped without writing anything. True only
         ' once the row is written.
         If Not IsNumeric(PI.Ladder) Then Return False
         Try
-            conn = New System.Data.OleDb.OleDbConnection(ConnString)
+            conn = New OleDbConnection(s_dbconnstring)
             If PlayerExist(PI.PlayerName) = True Then 'user in database
                 SQL = "Update " & s_dbtable & " Set pKills = pKills + " & PI.Kill & ", pDeaths = pDeaths + " & PI.Deaths & ", "
 
