@@ -11,7 +11,7 @@ grep -q renchat4.westwood.com /etc/hosts || echo "127.0.0.1 renchat4.westwood.co
 pgrep -f wolchat.exe >/dev/null || mono stubs/wolchat/bin/Debug/net48/wolchat.exe &
 # Help > Read Me runs notepad.exe: its stand-in shows the file with xmessage.
 export PATH="$PWD/stubs/notepad:$PATH"
-app=001_BlazeRegulatorNET/src/bin/Debug/net48
+app=BlazeRegulatorNET/src/bin/Debug/net48
 fds="$PWD/stubs/renegadeserver/bin/Debug/net48/"
 # The example's folder paths are relative; the copy gets them absolute, as Shell needs for Run FDS Normal.
 [ -f "$app/BRConfig.stand-in.ini" ] || sed "s#^\(FDSDir\|RenLogPath\)=.*#\1=$fds#" stubs/BRConfig.ini > "$app/BRConfig.stand-in.ini"
