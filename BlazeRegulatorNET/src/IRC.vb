@@ -1,6 +1,4 @@
 Imports System
-Imports BlazeRegulator_.NET.Network
-Imports BlazeRegulator_.NET.Structures
 Imports System.Collections
 
 Public Class IRC

@@ -2,19 +2,16 @@ Option Strict Off
 Option Explicit On 
 
 Imports BRLocalLadder
-Imports WinsockEx.WinsockEx
 Imports System.CodeDom.Compiler
 Imports System.IO
 Imports Microsoft.VisualBasic
-Imports RentFDS
-Imports IRCNet
 
 Partial Public Class frmStartup
     Inherits System.Windows.Forms.Form
 
 #Region "Variables"
     'FDSTalk variables
-    Private WithEvents IRC As New IRC   'IRCNet namespace
+    Private WithEvents IRC As New IRC
     ''' <summary>
     ''' WithEvents fields keep their Handles-bound handlers attached to whatever object the field
     ''' holds; assigning a new instance unhooks the old one and hooks the new one.

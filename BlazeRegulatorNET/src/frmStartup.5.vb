@@ -4,7 +4,6 @@ Option Strict Off
 Imports System.Data.SqlClient.SqlConnection
 Imports System.Data.SqlClient.SqlCommand
 Imports System.Data.SqlClient.SqlDataReader
-Imports System.Net.TcpListener
 Imports System.Net.Sockets
 Imports System.ComponentModel
 Imports System.Threading
