@@ -1,5 +1,4 @@
 Partial Public Class IRCSocket
-    Inherits Object
 
     Public Event DataArrival(ByVal sData As String)
     Public Event Disconnected()

@@ -51,7 +51,7 @@ Public Class PlayerWarning
             FileClose(1)
         Catch ex As Exception
             FileClose(1)
-            Console.WriteLine(ex.Message.ToString)
+            Console.WriteLine(ex.Message)
             Return False
         End Try
         ' Returns False when writing failed. Errors go only to the console.
@@ -83,7 +83,7 @@ Public Class PlayerWarning
             End If
         Catch ex As Exception
             FileClose(1)
-            Console.WriteLine(ex.Message.ToString)
+            Console.WriteLine(ex.Message)
         Finally
         End Try
 

@@ -1,5 +1,4 @@
 Public Class RenChat2
-    Inherits Object
 
     Public Event WOLNickNotFound(ByVal Nick As String)
     Public Event WOLStatsReturn(ByVal Stats As String, ByVal RawStats As String)
@@ -38,18 +37,13 @@ Public Class RenChat2
     End Function
 
     Private Sub cIRC_DataArrival(ByVal sData As String) Handles cIRC.DataArrival
-        Dim sMain As String = sData
         Dim sLines() As String = Nothing
         Dim sArgs() As String = Nothing
         Dim sTotalRanks As String
         Dim i As Integer = 0
         Dim ii As Integer = 0
-        Dim sCommand As String = Nothing
-        Dim iFileNum As Integer = 0
 
-        iFileNum = FreeFile()
-
-        sLines = Split(sMain, Chr(10))
+        sLines = Split(sData, Chr(10))
 
         For i = 0 To UBound(sLines) - LBound(sLines)
             If Mid(sLines(i), 1, 1) = ":" Then
@@ -60,7 +54,6 @@ Public Class RenChat2
         For ii = 0 To UBound(sLines) - LBound(sLines)
             sArgs = Split(sLines(ii), " ")
             ReDim Preserve sArgs(2000)
-            sCommand = sLines(ii)
 
             If Not sArgs(0) = "" Then
                 Select Case sArgs(0)

@@ -686,7 +686,7 @@ Public Class clsWebClient
         Catch ex As System.Exception
             StatusCode = "HTTP/1.0 400 Bad Request"
 
-            CallByNameProcedure = "400 Bad Request" & vbCrLf & vbCrLf & ex.Message.ToString
+            CallByNameProcedure = "400 Bad Request" & vbCrLf & vbCrLf & ex.Message
 
         End Try
     End Function

@@ -97,11 +97,11 @@ Partial Public Class frmStartup
         End If
     End Sub
     Private Sub IRC_IRC_Error(ByVal e As System.Exception) Handles IRC.IRC_Error
-        AT(e.Message.ToString, "", CType(0, TypeInput))
+        AT(e.Message, "", TypeInput.Normal)
         If IRCConn = True Then
             Me.IRC.DisconnectFromServer()
         End If
-        AT("You may need to reconnect to the FDS, i would recommend checking your IRC Settings first, and validating the server address & port", "", CType(0, TypeInput))
+        AT("You may need to reconnect to the FDS, i would recommend checking your IRC Settings first, and validating the server address & port", "", TypeInput.Normal)
     End Sub
     Private Sub IRC_IRC_Kick(ByVal user As String, ByVal KickedBy As String, ByVal reason As String) Handles IRC.IRC_Kick
         If user = Me.IRC.NickName Then

@@ -238,7 +238,7 @@ Partial Public Class frmStartup
             Return True
         Catch ex As Exception
             ' Unlike the ban list, a missing keyword file is reported to the user.
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
             Return False
         End Try
     End Function
@@ -405,7 +405,7 @@ Partial Public Class frmStartup
             Exit Sub
         Catch ex As Exception
             Dim strMessage As String
-            strMessage = ex.Message.ToString & "- Main Loadup"
+            strMessage = ex.Message & "- Main Loadup"
             If F IsNot Nothing Then F.Close()
             MsgBox(strMessage)
         End Try
