@@ -211,23 +211,23 @@ Public Class IRC
            ' which has no second token and is skipped.
            Dim arrTemp() As String = Split(strTemp, vbLf)
 
-           Dim mIndex1, NickIndex, ChannelIndex As Integer
+           Dim LineIndex, NickIndex As Integer
 
-           For mIndex1 = 0 To CInt(UBound(arrTemp) - LBound(arrTemp))
+           For LineIndex = 0 To UBound(arrTemp) - LBound(arrTemp)
                ' Drops the colon before the prefix, so token 0 is "nick!user@host" or a server
                ' name. Lines without a prefix, such as PING, are unaffected.
-               If Mid(arrTemp(mIndex1), 1, 1) = ":" Then arrTemp(mIndex1) = Mid(arrTemp(mIndex1), 2)
-           Next mIndex1
+               If Mid(arrTemp(LineIndex), 1, 1) = ":" Then arrTemp(LineIndex) = Mid(arrTemp(LineIndex), 2)
+           Next LineIndex
 
-           For ChannelIndex = 0 To CInt(UBound(arrTemp) - LBound(arrTemp))
-               Dim arrTemp2() As String = Split(arrTemp(ChannelIndex), " ")
+           For LineIndex = 0 To UBound(arrTemp) - LBound(arrTemp)
+               Dim arrTemp2() As String = Split(arrTemp(LineIndex), " ")
 
 
                ' Pads the token array to 2001 slots so that indexes 1 to 4 never go out of range
                ' on short lines. Missing tokens read as Nothing, and tokens past index 2000 are
                ' dropped.
                ReDim Preserve arrTemp2(2000)
-               Dim strRaw As String = arrTemp(ChannelIndex)
+               Dim strRaw As String = arrTemp(LineIndex)
                'check the first bit of each line for a command it has send
                If arrTemp2(0) = "PING" Then
                    ' Strips the leading colon and the trailing CR. For example, ":irc.x" plus CR
@@ -386,7 +386,7 @@ Public Class IRC
                RaiseEvent IRC_Raw_Recieved(strRaw)
 SkipLine:
 
-           Next ChannelIndex
+           Next LineIndex
        End Sub
 
        Private Function StripLineBreaks(ByVal text As String) As String

@@ -545,7 +545,7 @@ Partial Public Class frmStartup
 
                         FDSTalk.FDSSendMessage("Player " & CmdArg(1) & " has recieved warning " & Warning.GetWarning(CmdArg(1)) & "/" & Chr(53) & " from the server administration.")
 
-                        If CInt(Warning.GetWarning(CmdArg(1))) >= 5 Then
+                        If Warning.GetWarning(CmdArg(1)) >= 5 Then
                             FDSTalk.FDSKickPlayer(Players.GetPlayerID(CmdArg(1)))
                             FDSTalk.FDSSendMessage(CmdArg(1) & " has exceeded the maximum number of warnings(5) and has been kicked")
                             Warning.ClearWarning(CmdArg(1))

@@ -287,7 +287,7 @@ Partial Public Class frmStartup
     Private Sub CheckForID(ByVal user As String, ByVal command As String)
         Dim parr() = Split(command, " ")
         If Not IsRemoteAdmin(user) Then Exit Sub
-        Dim Iint1 As Integer
+        Dim i As Integer
         Select Case parr(0)
             Case "!register"
                 If UBound(parr) < 1 OrElse parr(1).Length < 8 Then
@@ -313,9 +313,9 @@ Partial Public Class frmStartup
                 End If
                 If UBound(parr) > 0 AndAlso pass = parr(1) Then
                     FDSTalk.FDSSendMessage(user & " has been identified as an in-game moderator.")
-                    For Iint1 = LBound(RemoteAdminList) To UBound(RemoteAdminList)
-                        If RemoteAdminList(Iint1).pName.ToLower = user.ToLower Then
-                            If RemoteAdminList(Iint1).IsTemp = False Then
+                    For i = LBound(RemoteAdminList) To UBound(RemoteAdminList)
+                        If RemoteAdminList(i).pName.ToLower = user.ToLower Then
+                            If RemoteAdminList(i).IsTemp = False Then
                                 FDSTalk.FDSSendMessage(txtFDSNickName.Text & " sets mode +o " & user.ToLower)
                             Else
                                 FDSTalk.FDSSendMessage(txtFDSNickName.Text & " sets mode +v " & user.ToLower)

@@ -574,7 +574,7 @@ Partial Public Class frmStartup
         RemoveFromBRBanList()
     End Sub
 
-    Private Sub btAdminKeywordAdd_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAdminKeywordAdd.Click
+    Private Sub btAdminKeywordAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAdminKeywordAdd.Click
         Dim strNewKeyword As String
         strNewKeyword = InputBox("Please enter a word to check for", "New Keyword")
 
@@ -586,24 +586,7 @@ Partial Public Class frmStartup
         AddToBRKeywordList(strNewKeyword)
     End Sub
 
-    Private Sub btAdminKeywordAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim strNewKeyword As String
-        strNewKeyword = InputBox("Please enter a word to check for", "New Keyword")
-
-        If strNewKeyword = "" Then
-            Exit Sub
-        End If
-
-        AddToBRKeywordList(strNewKeyword)
-    End Sub
-
-    Private Sub btAdminKeywordRemove_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAdminKeywordRemove.Click
-        If lstAdminKeywordList.SelectedIndex < 0 Then Exit Sub
-
-        RemoveFromBRKeywordList()
-    End Sub
-
-    Private Sub btAdminKeywordRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btAdminKeywordRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAdminKeywordRemove.Click
         If lstAdminKeywordList.SelectedIndex < 0 Then Exit Sub
 
         RemoveFromBRKeywordList()
